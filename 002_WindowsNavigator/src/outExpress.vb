@@ -1,0 +1,147 @@
+Option Explicit On 
+
+Imports System.Drawing.Printing
+Imports System.Drawing.Imaging
+Imports System.Drawing.Drawing2D
+Imports System.Web
+Imports System.Net.Mail
+Imports System.Windows.Forms
+Imports System.Net.HttpWebRequest
+Imports System.Math
+Imports System.DirectoryServices
+Imports System.Data.SqlClient
+Partial Public Class outExpress
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+    Private Sub outExpress_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Each loader catches its own errors, but creating the Outlook application sits outside
+        ' those Try blocks. A failure there reaches this Catch and skips the loaders after it.
+        Try
+            Call ver_emails()
+            Call ver_contatos()
+            Call ver_notes()
+        Catch
+        Finally
+        End Try
+    End Sub
+
+    Function ver_contatos()
+        Dim objApplication As New Outlook.ApplicationClass()
+        Dim objNameSpace As Outlook.NameSpace
+        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        Dim olFolder As Outlook.MAPIFolder
+        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts), Outlook.MAPIFolder)
+        Dim olItemContact As Outlook.ContactItem
+        Dim olItems As Outlook.Items
+        olItems = olFolder.Items
+        Dim i As Integer
+        Dim itmX As System.Windows.Forms.ListViewItem
+        Try
+            olItemContact = CType(olItems.GetFirst(), Outlook.ContactItem)
+            ' GetFirst and GetNext walk the same items that Count counts. An item that isn't a
+            ' ContactItem makes CType throw, and the Catch then ends the listing, so later
+            ' contacts are not shown.
+            For i = 1 To olFolder.Items.Count
+                itmX = New ListViewItem("", 0)
+                itmX.Checked() = True
+                itmX.SubItems.Add(olItemContact.FullName)
+                itmX.SubItems.Add(olItemContact.CompanyName)
+                itmX.SubItems.Add(olItemContact.MobileTelephoneNumber)
+                itmX.SubItems.Add(olItemContact.Email1Address)
+                ListView1.Items.AddRange(New System.Windows.Forms.ListViewItem() {itmX})
+                olItemContact = CType(olItems.GetNext(), Outlook.ContactItem)
+            Next
+        Catch
+        End Try
+    End Function
+
+    Function ver_notes()
+        Dim objApplication As New Outlook.ApplicationClass()
+        Dim objNameSpace As Outlook.NameSpace
+        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        Dim olFolder As Outlook.MAPIFolder
+        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderNotes), Outlook.MAPIFolder)
+        Dim olItemContact As Outlook.NoteItem
+        Dim olItems As Outlook.Items
+        olItems = olFolder.Items
+        Dim i As Integer
+        Try
+            olItemContact = CType(olItems.GetFirst(), Outlook.NoteItem)
+            For i = 1 To olFolder.Items.Count
+                ListView2.Items.Add(olItemContact.Subject, 1)
+                olItemContact = CType(olItems.GetNext(), Outlook.NoteItem)
+            Next
+        Catch
+        End Try
+    End Function
+
+    Function localizar_note(ByVal str As String)
+        Dim objApplication As New Outlook.ApplicationClass()
+        Dim objNameSpace As Outlook.NameSpace
+        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        Dim olFolder As Outlook.MAPIFolder
+        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderNotes), Outlook.MAPIFolder)
+        Dim olItemContact As Outlook.NoteItem
+        Dim olItems As Outlook.Items
+        olItems = olFolder.Items
+        Try
+            ' Doubling each embedded quote keeps a subject containing quotes inside the filter
+            ' string. Find returns only the first match, so notes sharing a subject always show
+            ' the first one. With no match, reading Body throws, and the empty Catch leaves the
+            ' previous text in place.
+            olItemContact = CType(olItems.Find("[Subject]=""" & Replace(str, """", """""") & """"), Outlook.NoteItem)
+            txtBNotes.Text = olItemContact.Body
+        Catch
+        End Try
+
+    End Function
+
+    Function ver_emails()
+        Dim objApplication As New Outlook.ApplicationClass()
+        Dim objNameSpace As Outlook.NameSpace
+        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        Dim olFolder As Outlook.MAPIFolder
+        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox), Outlook.MAPIFolder)
+        Dim olItemContact As Outlook.MailItem
+        Dim olItems As Outlook.Items
+        olItems = olFolder.Items
+        Dim i As Integer
+        Dim itmX As System.Windows.Forms.ListViewItem
+        Try
+            olItemContact = CType(olItems.GetFirst(), Outlook.MailItem)
+            ' The same cast rule applies here: the first inbox item that isn't a MailItem ends the
+            ' listing.
+            For i = 1 To olFolder.Items.Count
+                ' The empty first text fills the width-0 first column, so sender and subject land
+                ' under their headers.
+                itmX = New ListViewItem("", 0)
+                itmX.SubItems.Add(olItemContact.SenderName)
+                itmX.SubItems.Add(olItemContact.Subject)
+                ListView3.Items.AddRange(New System.Windows.Forms.ListViewItem() {itmX})
+                olItemContact = CType(olItems.GetNext(), Outlook.MailItem)
+            Next
+        Catch
+        End Try
+    End Function
+
+    Private Sub ListView2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView2.Click
+        Dim index As Integer
+        ' Each selected note is looked up in turn, so with several selected, the last one's text
+        ' is what stays shown.
+        For index = 0 To Me.ListView2.Items.Count - 1
+            If (ListView2.Items(index).Selected = True) Then
+                Call localizar_note(Me.ListView2.Items(index).Text)
+            End If
+        Next index
+    End Sub
+End Class
