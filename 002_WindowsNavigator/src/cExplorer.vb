@@ -53,7 +53,7 @@ Public Class cFileList
         nMaxFolder(0) = UBound(stFolders) + 1
         nMaxFolder(1) = UBound(stFiles) + 1
 
-        shFlags = SHGFI.SHGFI_SYSICONINDEX Or SHGFI.SHGFI_LARGEICON Or SHGFI.SHGFI_TYPENAME
+        shFlags = SHGFI.SYSICONINDEX Or SHGFI.LARGEICON Or SHGFI.TYPENAME
 
         With obListView
             .BeginUpdate()

@@ -12,7 +12,6 @@ Imports System.Threading
 Imports System.Data.SqlClient
 Imports System.Text
 Imports CP.Windows.Forms
-Imports System.String
 Imports System.Runtime.InteropServices
 Imports FolderBrowser
 Imports System.io.StreamReader
@@ -601,7 +600,6 @@ Partial Public Class frmMain
 
 #Region "options.vb"
 
-    Public Const WM_CLOSE As Int32 = &H10
 
     Private Sub MenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem26.Click
 

@@ -295,7 +295,7 @@ Partial Public Class frmMain
         End If
         Dim xmlWrite As XmlTextWriter = Nothing
         xmlWrite = New XmlTextWriter(localiza_cam_com() + "\VELTALIABackup\lg.xml", Nothing)
-        xmlWrite.Formatting = Xml.Formatting.Indented
+        xmlWrite.Formatting = System.Xml.Formatting.Indented
         xmlWrite.Indentation = 4
         xmlWrite.IndentChar = " "
         xmlWrite.WriteStartDocument(True)
@@ -349,7 +349,7 @@ Partial Public Class frmMain
         End If
         Dim xmlWrite As XmlTextWriter = Nothing
         xmlWrite = New XmlTextWriter(localiza_cam_com() + "\VELTALIABackup\user.xml", Nothing)
-        xmlWrite.Formatting = Xml.Formatting.Indented
+        xmlWrite.Formatting = System.Xml.Formatting.Indented
         xmlWrite.Indentation = 4
         xmlWrite.IndentChar = " "
         xmlWrite.WriteStartDocument(True)
@@ -540,7 +540,7 @@ Partial Public Class frmMain
 
         With xmlWrite
             .Indentation = 4
-            .Formatting = Xml.Formatting.Indented
+            .Formatting = System.Xml.Formatting.Indented
 
             ' Grava declaração xml
             .WriteStartDocument()

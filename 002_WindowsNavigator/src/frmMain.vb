@@ -337,4 +337,32 @@ Partial Public Class frmMain
 
     Private caminho As String
     Private int As Integer
+
+    ''' <summary>
+    ''' InternetDial's flag for dialing with no prompt.
+    ''' </summary>
+    Const INTERNET_DIAL_UNATTENDED As Integer = &H8000
+
+    ''' <summary>
+    ''' The rectangle (screen coordinates) that WM_MOVING's lParam points to.
+    ''' </summary>
+    <StructLayout(LayoutKind.Sequential)> Public Structure WM_MOVINGRECT
+        Public Left As Integer
+        Public Top As Integer
+        Public Right As Integer
+        Public Bottom As Integer
+    End Structure
+
+    ''' <summary>
+    ''' An owner with no window, for dialogs that need one.
+    ''' </summary>
+    Public Class NullWindow
+        Implements System.Windows.Forms.IWin32Window
+        Public Shared ReadOnly Window As New NullWindow
+        Public ReadOnly Property Handle() As IntPtr Implements System.Windows.Forms.IWin32Window.Handle
+            Get
+                Return IntPtr.Zero
+            End Get
+        End Property
+    End Class
 End Class

@@ -122,4 +122,16 @@ Module mStrings
         End If
 
     End Function
+
+    ' The file name with each accented letter replaced by its plain one, e.g. "relatório ação.doc"
+    ' gives "relatorio acao.doc".
+    Public Function remove_acento(ByVal stName As String) As String
+        Dim stResult As New System.Text.StringBuilder
+        For Each chLetter As Char In stName.Normalize(System.Text.NormalizationForm.FormD)
+            If Globalization.CharUnicodeInfo.GetUnicodeCategory(chLetter) <> Globalization.UnicodeCategory.NonSpacingMark Then
+                stResult.Append(chLetter)
+            End If
+        Next
+        Return stResult.ToString.Normalize(System.Text.NormalizationForm.FormC)
+    End Function
 End Module

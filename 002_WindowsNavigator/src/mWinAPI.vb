@@ -17,6 +17,7 @@ Module mWinAPI
     Public Const DRIVE_REMOTE As Byte = 4
     Public Const DRIVE_CDROM As Byte = 5
     Public Const DRIVE_RAMDISK As Byte = 6
+    Public Const FILE_ATTRIBUTE_DIRECTORY As Integer = &H10
 
     ' Constants - Imagelists.
     Public Const LVM_FIRST As Long = 4096
