@@ -123,7 +123,7 @@ Module mWinAPI
     ''' <summary>
     ''' cbFileInfo must be the marshalled size of SHFILEINFO.
     ''' </summary>
-    Public Declare Function SHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfoA" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As Integer
+    Public Declare Function SHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfoA" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As Integer
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     ''' <summary>
     ''' Used with GENERIC_READ, FILE_SHARE_READ and OPEN_EXISTING above; each handle returned must
