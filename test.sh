@@ -1,0 +1,19 @@
+#!/bin/bash
+# Builds everything, then runs the NUnit tests under Mono with the Windows stand-in preloaded, on a
+# fresh drive folder (run/test-C). Needs a display (CI runs it under Xvfb). Prints "N passed, N failed".
+set -e
+cd "$(dirname "$0")"
+./build.sh
+export WIN32_DRIVE=$PWD/run/test-C
+rm -rf "$WIN32_DRIVE"
+source stubs/env.sh
+console=${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.22.0/tools/nunit3-console.exe
+set +e
+LD_PRELOAD=$WIN32_PRELOAD mono "$console" tests/bin/Debug/Tests.dll --inprocess --workers=0 --noheader --result=run/TestResult.xml "$@"
+status=$?
+python3 - <<'PY'
+import xml.etree.ElementTree as ET
+r = ET.parse('run/TestResult.xml').getroot()
+print(f"{r.get('passed')} passed, {r.get('failed')} failed")
+PY
+exit $status

@@ -1,0 +1,64 @@
+Imports System.Reflection
+
+''' <summary>
+''' Runs the program's main window as splash opens it, and answers each message box it raises
+''' (the first answers queued in Answers, then Yes), keeping their texts in Messages.
+''' </summary>
+Module Host
+
+    Public Messages As New List(Of String)
+    Public Answers As New Queue(Of DialogResult)
+    Private WithEvents dismisser As New Timer With {.Interval = 100}
+
+    Public ReadOnly Property Drive() As String
+        Get
+            Return Environment.GetEnvironmentVariable("WIN32_DRIVE")
+        End Get
+    End Property
+
+    ''' <summary>The program's data folder, WIN32_DRIVE\Program Files\VELTALIABackup.</summary>
+    Public ReadOnly Property DataFolder() As String
+        Get
+            Return Path.Combine(Drive, "Program Files", "VELTALIABackup")
+        End Get
+    End Property
+
+    Public Function OpenMain() As Windows_Navigator.frmMain
+        Messages.Clear()
+        Dim form As New Windows_Navigator.frmMain
+        Run(Sub() form.Show())
+        Return form
+    End Function
+
+    ''' <summary>Runs action, then lets the window handle its messages for a moment.</summary>
+    Public Sub Run(ByVal action As Action)
+        dismisser.Start()
+        action()
+        Dim until As Date = Date.Now.AddMilliseconds(300)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>Waits, handling the window's messages, until done holds or the seconds pass.</summary>
+    Public Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        While Not done() AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return done()
+    End Function
+
+    Private Sub Dismiss(ByVal sender As Object, ByVal e As EventArgs) Handles dismisser.Tick
+        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If form.GetType().Name = "MessageBoxForm" AndAlso form.Visible Then
+                Dim text As FieldInfo = form.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                Messages.Add(CStr(text.GetValue(form)))
+                form.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
+            End If
+        Next
+    End Sub
+
+End Module
