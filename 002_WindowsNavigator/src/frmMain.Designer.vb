@@ -673,6 +673,7 @@ Partial Public Class frmMain
         '
         'ExplorerTreeA
         '
+        Me.ExplorerTreeA.Nodes.AddRange(New System.Windows.Forms.TreeNode() {New System.Windows.Forms.TreeNode("Desktop", New System.Windows.Forms.TreeNode() {New System.Windows.Forms.TreeNode("My Computer")})})
         Me.ExplorerTreeA.ImageList = Me.ImageList1
         Me.ExplorerTreeA.HideSelection = False
         Me.ExplorerTreeA.Location = New System.Drawing.Point(8, 32)
