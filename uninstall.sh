@@ -1,0 +1,5 @@
+#!/bin/bash
+# Starts UnInstaller.exe (build.sh first) with the Windows stand-in, so C:\ is WIN32_DRIVE.
+cd "$(dirname "$0")"
+source stubs/env.sh
+LD_PRELOAD=$WIN32_PRELOAD exec mono 003_UnInstaller/src/bin/Debug/UnInstaller.exe "$@"
