@@ -41,6 +41,16 @@ Module Host
         End While
     End Sub
 
+    ''' <summary>Clicks a button as a user does, on its tab page.</summary>
+    Public Sub Click(ByVal button As Button)
+        Dim page As Control = button.Parent
+        While page IsNot Nothing AndAlso Not TypeOf page Is TabPage
+            page = page.Parent
+        End While
+        If page IsNot Nothing Then Run(Sub() CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage))
+        Run(Sub() button.PerformClick())
+    End Sub
+
     ''' <summary>Waits, handling the window's messages, until done holds or the seconds pass.</summary>
     Public Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
         Dim until As Date = Date.Now.AddSeconds(seconds)

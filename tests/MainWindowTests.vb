@@ -41,4 +41,64 @@ Public Class MainWindowTests
         Assert.That(form.FileListA.Items(2).SubItems(1).Text, [Is].EqualTo("5"))
     End Sub
 
+    <Test, Order(3)> Public Sub AddingAFolderAddsItsFiles()
+        form.FileListA.Items(1).Selected = True
+        form.FileListA.Items(2).Selected = True
+        Click(form.Button1)
+        Dim paths = form.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        Assert.That(paths, [Is].EqualTo({form.UNCPath.Text & "Sub/b.txt", form.UNCPath.Text & "a.txt"}))
+        Assert.That(form.btn_NextPACKAGE.Enabled, [Is].True)
+    End Sub
+
+    <Test, Order(4)> Public Sub WrongPackagesAreRefused()
+        Run(Sub() form.RadioButton4.Checked = True)
+        form.txtFName.Text = ""
+        Click(form.Button9)
+        form.txtFName.Text = "my.docs"
+        Click(form.btn_NextPACKAGE)
+        form.txtFName.Text = "docs"
+        Click(form.btn_NextPACKAGE)
+        Assert.That(Messages, [Is].EqualTo({"Digite um nome para o pacote.", "O nome não pode conter @ ; % ^ | / . ou ,", "Escolha o tipo do pacote."}))
+        Run(Sub() form.RadioButton2.Checked = True)
+        Click(form.btn_NextPACKAGE)
+        Assert.That(form.TabControl2.SelectedTab, [Is].SameAs(form.TabPage5))
+        Messages.Clear()
+        Run(Sub() form.rsSemana.Checked = True)
+        Click(form.Button10)
+        Assert.That(Messages, [Is].EqualTo({"Escolha pelo menos um dia da semana."}))
+    End Sub
+
+    <Test, Order(5)> Public Sub FinishWritesTheScheduledPackage()
+        form.CheckBox2.Checked = True
+        form.CheckBox4.Checked = True
+        form.dt.Value = New Date(2026, 1, 1, 14, 30, 0)
+        form.TextBox5.Text = "ana"
+        form.TextBox6.Text = "secret"
+        Messages.Clear()
+        Click(form.Button10)
+        Assert.That(Messages, [Is].EqualTo({"O pacote foi criado e agendado."}))
+        Assert.That(File.ReadAllLines(Path.Combine(DataFolder, "docs.txt")), Has.Length.EqualTo(2).And.Some.EndsWith("Docs\a.txt"))
+        Dim extrato As New XmlDocument
+        extrato.Load(Path.Combine(DataFolder, "extrato.xml"))
+        Dim package As XmlElement = extrato.SelectSingleNode("//PacotePBackup")
+        Assert.That(package.GetAttribute("Pacote"), [Is].EqualTo("docs"))
+        Assert.That(package.GetAttribute("Agendado"), [Is].EqualTo("S[1][3][hr:14:30:00]"))
+        Assert.That(form.ListView3.Items(0).SubItems(1).Text, [Is].EqualTo("docs"))
+    End Sub
+
+    <Test, Order(6)> Public Sub LanguageRelabelsAndIsRemembered()
+        Run(Sub() form.MenuItem12.PerformClick())
+        Assert.That(form.TabPage5.Text, [Is].EqualTo("Zeitplan"))
+        Run(Sub() form.MenuItem15.PerformClick())
+        Assert.That({form.TabPage5.Text, form.Button10.Text, form.MenuItem1.Text}, [Is].EqualTo({"Schedule", "Finish", "&File"}))
+        Messages.Clear()
+        form.ListView3.SelectedItems.Clear()
+        Run(Sub() form.MenuItem13.PerformClick())
+        Assert.That(Messages, [Is].EqualTo({"Select a package first."}))
+        Dim again As frmMain = OpenMain()
+        Assert.That(again.TabPage5.Text, [Is].EqualTo("Schedule"))
+        Assert.That(again.ListView3.Items(0).SubItems(1).Text, [Is].EqualTo("docs"))
+        again.Dispose()
+    End Sub
+
 End Class
