@@ -18,16 +18,16 @@ Public Class frm_log_backup
     Dim bitMaps As ArrayList
 
     Private Sub log_backup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The log path is fixed; when the file is missing only a notice is shown and the grid
-        ' stays empty.
-        Dim Fi As New FileInfo("c:\VELTALIABackup\controle_ver.xml")
+        ' The log is the control file the backups write, under Program Files; when the file is
+        ' missing only a notice is shown and the grid stays empty.
+        Dim Fi As New FileInfo(New ProgramFileDir().RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "SOFTWARE\Microsoft\Windows\CurrentVersion", "ProgramFilesDir") & "\VELTALIABackup\controle_ver.xml")
         If Not Fi.Exists = True Then
             MessageBox.Show("Nenhum Backup foi Executado")
         Else
             Try
                 Dim ds As DataSet = New DataSet()
 
-                ds.ReadXml("c:\VELTALIABackup\controle_ver.xml")
+                ds.ReadXml(Fi.FullName)
 
                 Dim dt_log As DataTable = New DataTable()
                 ' Index 1 is the second table ReadXml builds from the file, so the log needs at
