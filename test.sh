@@ -5,8 +5,11 @@ set -e
 cd "$(dirname "$0")"
 ./build.sh
 export WIN32_DRIVE=$PWD/run/test-C
-rm -rf "$WIN32_DRIVE"
+export FTP_ROOT=$PWD/run/test-ftp
+rm -rf "$WIN32_DRIVE" "$FTP_ROOT"
 source stubs/env.sh
+source stubs/servers.sh
+trap 'kill $SERVER_PIDS 2> /dev/null' EXIT
 console=${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.22.0/tools/nunit3-console.exe
 set +e
 LD_PRELOAD=$WIN32_PRELOAD mono "$console" tests/bin/Debug/Tests.dll --inprocess --workers=0 --noheader --result=run/TestResult.xml "$@"

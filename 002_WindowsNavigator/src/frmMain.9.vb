@@ -124,7 +124,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Function IsInsideFolder(ByVal baseDir As String, ByVal target As String) As Boolean
-        Dim root As String = Path.GetFullPath(baseDir).TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar) + Path.DirectorySeparatorChar
+        Dim root As String = Path.GetFullPath(baseDir).TrimEnd("\"c) & "\"
         Dim full As String = Path.GetFullPath(target)
         Return full.StartsWith(root, StringComparison.OrdinalIgnoreCase)
     End Function

@@ -13,7 +13,12 @@ Namespace com.dorsano.www
 
         Public Sub New()
             MyBase.New
-            Me.Url = "http://www.ftpservice.example/ws_ftp/service1.asmx"
+            Dim urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("Windows_Navigator.com.dorsano.www.FTPWebService")
+            If (Not (urlSetting) Is Nothing) Then
+                Me.Url = urlSetting
+            Else
+                Me.Url = "http://www.ftpservice.example/ws_ftp/service1.asmx"
+            End If
         End Sub
 
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://www.webservice.example/Desenvolvedor", RequestNamespace:="http://www.webservice.example", ResponseNamespace:="http://www.webservice.example", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)> _
