@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports Windows_Navigator
 
-' J1, J2, J4, J5, J6, J7, J16, J22, J24: the main window as a user drives it.
+' J1, J2, J4, J6, J16, J22, J24: the main window as a user drives it.
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MainWindowTests
 
@@ -99,6 +99,29 @@ Public Class MainWindowTests
         Assert.That(again.TabPage5.Text, [Is].EqualTo("Schedule"))
         Assert.That(again.ListView3.Items(0).SubItems(1).Text, [Is].EqualTo("docs"))
         again.Dispose()
+    End Sub
+
+    <Test, Order(7)> Public Sub WizardStepsAndCloses()
+        Dim link = Sub(name As String) Run(Sub() GetType(frmMain).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
+        link("LinkLabel2_LinkClicked")
+        Assert.That(form.Label3.Text, Does.StartWith("Select the files from the Explorer"))
+        Assert.That(form.LinkLabel3.Visible, [Is].True)
+        link("LinkLabel3_LinkClicked")
+        Assert.That(form.Label3.Text, Does.StartWith("This Wizard will help you"))
+        Assert.That(form.LinkLabel3.Visible, [Is].False)
+        link("LinkLabel1_LinkClicked")
+        Assert.That(form.pnWizard.Visible, [Is].False)
+    End Sub
+
+    <Test, Order(8)> Public Sub StatusBarShowsTheConnection()
+        Messages.Clear()
+        Run(Sub() GetType(frmMain).GetMethod("stbar_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
+        Dim lan As Boolean = Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces().Any(Function(n) n.OperationalStatus = Net.NetworkInformation.OperationalStatus.Up AndAlso n.NetworkInterfaceType <> Net.NetworkInformation.NetworkInterfaceType.Loopback)
+        If lan Then
+            Assert.That(Messages.Single(), Does.StartWith("Connect: YES").And.Contains("USE: LAN").And.Contains(">> ON-LINE <<"))
+        Else
+            Assert.That(Messages.Single(), [Is].EqualTo("Connect: NO"))
+        End If
     End Sub
 
 End Class
