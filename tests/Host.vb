@@ -51,16 +51,6 @@ Module Host
         Run(Sub() button.PerformClick())
     End Sub
 
-    ''' <summary>Waits, handling the window's messages, until done holds or the seconds pass.</summary>
-    Public Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        While Not done() AndAlso Date.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Return done()
-    End Function
-
     Private Sub Dismiss(ByVal sender As Object, ByVal e As EventArgs) Handles dismisser.Tick
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
             If form.GetType().Name = "MessageBoxForm" AndAlso form.Visible Then

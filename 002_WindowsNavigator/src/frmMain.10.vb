@@ -604,7 +604,7 @@ Partial Public Class frmMain
     ''' which callers extend with "\VELTALIABackup\". If the value is empty the result is "Erro", so
     ''' those paths become relative ones.
     ''' </summary>
-    Function localiza_cam_com() As String
+    Shared Function localiza_cam_com() As String
         Dim strReturn As String = ""
 
         Dim ProgramFileDir As New ProgramFileDir

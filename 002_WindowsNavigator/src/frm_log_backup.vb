@@ -20,7 +20,7 @@ Public Class frm_log_backup
     Private Sub log_backup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The log is the control file the backups write, under Program Files; when the file is
         ' missing only a notice is shown and the grid stays empty.
-        Dim Fi As New FileInfo(New ProgramFileDir().RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "SOFTWARE\Microsoft\Windows\CurrentVersion", "ProgramFilesDir") & "\VELTALIABackup\controle_ver.xml")
+        Dim Fi As New FileInfo(frmMain.localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
         If Not Fi.Exists = True Then
             MessageBox.Show("Nenhum Backup foi Executado")
         Else
