@@ -12,7 +12,7 @@ source stubs/servers.sh
 trap 'kill $SERVER_PIDS 2> /dev/null' EXIT
 console=${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.22.0/tools/nunit3-console.exe
 set +e
-LD_PRELOAD=$WIN32_PRELOAD mono "$console" tests/bin/Debug/Tests.dll --inprocess --workers=0 --noheader --result=run/TestResult.xml "$@"
+LD_PRELOAD=$WIN32_PRELOAD mono "$console" tests/bin/Debug/Tests.dll --inprocess --domain=Single --workers=0 --noheader --result=run/TestResult.xml "$@"
 status=$?
 python3 - <<'PY'
 import xml.etree.ElementTree as ET

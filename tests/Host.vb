@@ -8,7 +8,8 @@ Module Host
 
     Public Messages As New List(Of String)
     Public Answers As New Queue(Of DialogResult)
-    Private WithEvents dismisser As New Timer With {.Interval = 100}
+    Private WithEvents dismisser As Timer
+    Private answered As New HashSet(Of Form)
 
     Public ReadOnly Property Drive() As String
         Get
@@ -25,6 +26,7 @@ Module Host
 
     Public Function OpenMain() As Windows_Navigator.frmMain
         Messages.Clear()
+        dismisser = New Timer With {.Interval = 100}
         Dim form As New Windows_Navigator.frmMain
         Run(Sub() form.Show())
         Return form
@@ -41,6 +43,14 @@ Module Host
         End While
     End Sub
 
+    ''' <summary>Lets the window run until condition holds, 30 s at most.</summary>
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim until As Date = Date.Now.AddSeconds(30)
+        While Not condition() AndAlso Date.Now < until
+            Run(Sub() Threading.Thread.Sleep(10))
+        End While
+    End Sub
+
     ''' <summary>Clicks a button as a user does, on its tab page.</summary>
     Public Sub Click(ByVal button As Button)
         Dim page As Control = button.Parent
@@ -53,10 +63,12 @@ Module Host
 
     Private Sub Dismiss(ByVal sender As Object, ByVal e As EventArgs) Handles dismisser.Tick
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If form.GetType().Name = "MessageBoxForm" AndAlso form.Visible Then
+            If form.GetType().Name = "MessageBoxForm" AndAlso form.Visible AndAlso answered.Add(form) Then
                 Dim text As FieldInfo = form.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                 Messages.Add(CStr(text.GetValue(form)))
-                form.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
+                Dim answer As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
+                ' Answered on the box's own thread, which may be a worker's.
+                form.BeginInvoke(New MethodInvoker(Sub() form.DialogResult = answer))
             End If
         Next
     End Sub

@@ -236,7 +236,7 @@ Partial Public Class frmMain
         StOperacao(0, "", 1)
     End Sub
     ''' <summary>
-    ''' model 0 shows frmSt modally and blocks until it closes. Any other value closes it. tam is
+    ''' model 0 shows frmSt modally and blocks until it closes. Any other value ends it. tam is
     ''' the dialog height, and callers pass 56 or 88.
     ''' </summary>
     Public Sub StOperacao(Optional ByVal tam As Integer = 0, Optional ByVal st As String = "", Optional ByVal model As Integer = 0, Optional ByVal thr As Object = "")
@@ -265,7 +265,9 @@ Partial Public Class frmMain
             End If
         Else
 
-            frmSt.Close()
+            ' Posted to the window's thread, so a worker's call ends the dialog once it is shown;
+            ' a dialog result ends it even while a message box has disabled it.
+            BeginInvoke(New MethodInvoker(Sub() frmSt.DialogResult = DialogResult.Cancel))
         End If
 
     End Sub

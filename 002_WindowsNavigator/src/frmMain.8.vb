@@ -286,7 +286,7 @@ Partial Public Class frmMain
             ProgressBar1.ForeColor = Color.Red
             ProgressBar1.Value = 200
             ProgressBar1.Visible = False
-            frmSt.Close()
+            StOperacao(0, "", 1)
             Me.StatusBarPanel1.Text = "Files Successfuly Backuped"
             Client.UploadFile(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml", "controle_ver.xml")
             Call Desconectar()
@@ -408,6 +408,10 @@ Partial Public Class frmMain
         Next
 
     End Sub
+    ''' <summary>
+    ''' ProtectedFile takes the name after the last \ or /, as the upload does: under Mono,
+    ''' FileInfo.Name of a \-joined path is the whole path.
+    ''' </summary>
     Public Sub Criar(ByVal entry As FileInfo, Optional ByVal status As String = "Efetuado Com Sucesso")
         Try
 
@@ -416,7 +420,7 @@ Partial Public Class frmMain
             Dim xmlComment As XmlDocumentFragment
             xmlComment = xmm_cria.CreateDocumentFragment()
             With xmlComment
-                .InnerXml = "<arq Name=" & """" & System.Security.SecurityElement.Escape(entry.FullName.ToString) & """" & " Created=" & """" & entry.CreationTime.ToString & """" & " Last_Access=" & """" & entry.LastAccessTime.ToString & """" & " Last_Writer=" & """" & entry.LastWriteTime.ToString & """" & " Backup_Effected=" & """" & Date.Now.ToString & """" & " Status_Backup=" & """" & status & """" & " ProtectedFile=" & """" & System.Security.SecurityElement.Escape(remove_acento(entry.Name.ToString)) & "_FS_" & (numb + 1).ToString & ".zip" & """" & "/>"
+                .InnerXml = "<arq Name=" & """" & System.Security.SecurityElement.Escape(entry.FullName.ToString) & """" & " Created=" & """" & entry.CreationTime.ToString & """" & " Last_Access=" & """" & entry.LastAccessTime.ToString & """" & " Last_Writer=" & """" & entry.LastWriteTime.ToString & """" & " Backup_Effected=" & """" & Date.Now.ToString & """" & " Status_Backup=" & """" & status & """" & " ProtectedFile=" & """" & System.Security.SecurityElement.Escape(remove_acento(Path.GetFileName(entry.FullName.Replace("\"c, "/"c)))) & "_FS_" & (numb + 1).ToString & ".zip" & """" & "/>"
                 Dim nlistMusic As XmlNode = xmm_cria.DocumentElement.LastChild
                 nlistMusic.InsertAfter(xmlComment, nlistMusic.LastChild)
                 xmm_cria.Save(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")

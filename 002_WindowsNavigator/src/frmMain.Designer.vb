@@ -1463,6 +1463,7 @@ Partial Public Class frmMain
         'ProgressBar1
         '
         Me.ProgressBar1.Visible = False
+        Me.ProgressBar1.Maximum = 200
         Me.ProgressBar1.Location = New System.Drawing.Point(530, 500)
         Me.ProgressBar1.Name = "ProgressBar1"
         Me.ProgressBar1.Size = New System.Drawing.Size(254, 16)

@@ -55,22 +55,20 @@ Module Service
         Return data
     End Function
 
-    ''' <summary>The SOAP response, the DataSet as schema and diffgram, as DataSet serializes.</summary>
+    ''' <summary>The SOAP response, the DataSet as schema and diffgram, as DataSet serializes; one
+    ''' writer, so the DataSet's elements leave the response's default namespace.</summary>
     Function Reply(ByVal data As DataSet) As Byte()
-        data.AcceptChanges()
-        Dim schema As New StringWriter, rows As New StringWriter
-        Dim settings As New XmlWriterSettings With {.OmitXmlDeclaration = True}
-        Using writer As XmlWriter = XmlWriter.Create(schema, settings)
+        Dim buffer As New MemoryStream
+        Using writer As XmlWriter = XmlWriter.Create(buffer, New XmlWriterSettings With {.Encoding = New Text.UTF8Encoding(False)})
+            writer.WriteStartElement("soap", "Envelope", "http://schemas.xmlsoap.org/soap/envelope/")
+            writer.WriteStartElement("soap", "Body", "http://schemas.xmlsoap.org/soap/envelope/")
+            writer.WriteStartElement("Consultar_DadosResponse", ServiceNamespace)
+            writer.WriteStartElement("Consultar_DadosResult", ServiceNamespace)
             data.WriteXmlSchema(writer)
-        End Using
-        Using writer As XmlWriter = XmlWriter.Create(rows, settings)
             data.WriteXml(writer, XmlWriteMode.DiffGram)
+            writer.WriteEndDocument()
         End Using
-        Dim result As String = schema.ToString() & rows.ToString()
-        Return Text.Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""utf-8""?>" &
-            "<soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/""><soap:Body>" &
-            "<Consultar_DadosResponse xmlns=""" & ServiceNamespace & """><Consultar_DadosResult>" & result &
-            "</Consultar_DadosResult></Consultar_DadosResponse></soap:Body></soap:Envelope>")
+        Return buffer.ToArray()
     End Function
 
 End Module

@@ -58,7 +58,7 @@ Public Class FtpConnection
     Private Sub Log(ByVal level As FtpTraceLevel, ByVal message As String)
         If message.StartsWith("Response:") Then
             SyncLock history
-                history.AppendLine(message.Substring(9).Trim())
+                history.AppendLine(message.Replace("Response:", "").Trim())
             End SyncLock
         End If
     End Sub

@@ -11,9 +11,12 @@ Namespace com.dorsano.www
     Public Class FTPWebService
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
 
+        ' Read before the base constructor runs: under Mono that constructor hands the configuration
+        ' over to System.Web's, which no longer holds the program's appSettings.
+        Private Shared ReadOnly urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("Windows_Navigator.com.dorsano.www.FTPWebService")
+
         Public Sub New()
             MyBase.New
-            Dim urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("Windows_Navigator.com.dorsano.www.FTPWebService")
             If (Not (urlSetting) Is Nothing) Then
                 Me.Url = urlSetting
             Else

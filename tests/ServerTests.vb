@@ -1,0 +1,111 @@
+Imports System.Xml
+Imports ICSharpCode.SharpZipLib.Zip
+Imports Windows_Navigator
+
+' J8 to J15: the main window against the web-service and FTP stand-ins that test.sh starts.
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class ServerTests
+
+    Private form As frmMain
+
+    Private ReadOnly Property FtpRoot() As String
+        Get
+            Return Environment.GetEnvironmentVariable("FTP_ROOT")
+        End Get
+    End Property
+
+    ''' <summary>A package "pk" of two files, one already a zip, and one that is missing.</summary>
+    <OneTimeSetUp> Public Sub Open()
+        Directory.CreateDirectory(Path.Combine(Drive, "Bk"))
+        Directory.CreateDirectory(DataFolder)
+        File.Delete(Path.Combine(DataFolder, "lg.xml"))
+        File.WriteAllText(Path.Combine(Drive, "Bk", "one.txt"), "first file")
+        File.WriteAllBytes(Path.Combine(Drive, "Bk", "two.zip"), New Byte() {80, 75, 5, 6, 1, 2, 3})
+        File.WriteAllLines(Path.Combine(DataFolder, "pk.txt"), {"/:\Bk\one.txt", "/:\Bk\two.zip", "/:\Bk\gone.txt"})
+        Schedule("pk", Date.Now.AddHours(12))
+        form = OpenMain()
+    End Sub
+
+    <OneTimeTearDown> Public Sub Close()
+        form.Dispose()
+    End Sub
+
+    Private Sub Schedule(ByVal package As String, ByVal time As Date)
+        File.WriteAllText(Path.Combine(DataFolder, "extrato.xml"), "<FRONTSAFECONFIGURATION><PacotePBackup Pacote=""" & package & """ Agendado=""D[Exclusivo][hr:" & time.ToLongTimeString() & "]"" /></FRONTSAFECONFIGURATION>")
+    End Sub
+
+    Private Sub Connect(ByVal password As String)
+        form.TextBox3.Text = "demo"
+        form.TextBox4.Text = password
+        Click(form.Button3)
+    End Sub
+
+    Private Function ServerRows() As List(Of String)
+        Return form.lv_Server.Items.Cast(Of ListViewItem).Select(Function(i) String.Join(";", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text).Where(Function(t, n) n <> 1))).ToList()
+    End Function
+
+    ''' <summary>The entry of a zip file, read whole.</summary>
+    Private Function Unzip(ByVal zip As String) As String
+        Using file As New ZipFile(zip)
+            Using reader As New StreamReader(file.GetInputStream(file(0)))
+                Return file(0).Name & ":" & reader.ReadToEnd()
+            End Using
+        End Using
+    End Function
+
+    <Test, Order(1)> Public Sub AWrongPasswordIsNotIdentified()
+        Connect("wrong")
+        Run(Sub() Threading.Thread.Sleep(500))
+        Assert.That(Messages, [Is].EqualTo({"Usuário não encontrado ou conexão não estabelecida."}))
+        Messages.Clear()
+        Run(Sub() form.MenuItem26.PerformClick())
+        Assert.That(Messages, [Is].EqualTo({"Você não está conectado ao servidor."}))
+    End Sub
+
+    <Test, Order(2)> Public Sub BackupNowUploadsTheEncryptedZipsAndRecordsThem()
+        Connect("demo123")
+        Assert.That(form.StatusBarPanel2.Text, [Is].EqualTo("Cota: 102400KB"), String.Join("|", Messages))
+        Assert.That(form.txtReturn.Text, Does.Contain("230 Login successful."))
+        Assert.That(ServerRows(), [Is].EqualTo({"..;..;.."}))
+        Run(Sub() form.ListView3.Items(0).Selected = True)
+        Messages.Clear()
+        Run(Sub() form.MenuItem13.PerformClick())
+        WaitFor(Function() File.Exists(Path.Combine(FtpRoot, "controle_ver.xml")))
+        Run(Sub() Threading.Thread.Sleep(500))
+        Assert.That(Directory.GetFiles(FtpRoot).Select(Function(f) Path.GetFileName(f)), [Is].EquivalentTo({"one.txt_FS_1.zip", "two.zip_FS_2.zip", "controle_ver.xml"}))
+        Dim control As New XmlDocument
+        control.Load(Path.Combine(FtpRoot, "controle_ver.xml"))
+        Dim rows = control.SelectNodes("//arq").Cast(Of XmlElement).Select(Function(a) a.GetAttribute("ProtectedFile") & " " & a.GetAttribute("Status_Backup")).ToList()
+        Assert.That(rows, [Is].EqualTo({"one.txt_FS_1.zip Efetuado Com Sucesso", "two.zip_FS_2.zip Efetuado Com Sucesso", "gone.txt_FS_2.zip Arquivo nao localizado"}))
+        Assert.That(File.ReadAllBytes(Path.Combine(FtpRoot, "one.txt_FS_1.zip")).Take(2), [Is].Not.EqualTo({80, 75}))
+        Run(Sub() form.MenuItem26.PerformClick())
+        Assert.That(Messages, [Is].EqualTo({"Você não está conectado ao servidor."}))
+    End Sub
+
+    <Test, Order(3)> Public Sub ActiveModeListsTheBackupsWithTheirFolder()
+        Run(Sub() form.MenuItem30.PerformClick())
+        Connect("demo123")
+        Assert.That(ServerRows().First(), [Is].EqualTo("..;..;.."))
+        Assert.That(ServerRows(), [Is].EquivalentTo({"..;..;..", "one.txt_FS_1.zip;192;/:\Bk", "two.zip_FS_2.zip;32;/:\Bk"}))
+    End Sub
+
+    <Test, Order(4)> Public Sub DownloadWritesTheDecryptedZipsIntoTheOriginFolder()
+        For Each item As ListViewItem In form.lv_Server.Items
+            item.Selected = item.Index > 0
+        Next
+        Click(form.Button18)
+        Dim received As String = Path.Combine(Drive, "Program Files", "VELTALIABackup_FilesReceived", "Bk")
+        Assert.That(Unzip(Path.Combine(received, "one.txt.zip")), [Is].EqualTo("one.txt:first file"))
+        Assert.That(File.ReadAllBytes(Path.Combine(received, "two.zip.zip")), [Is].EqualTo(New Byte() {80, 75, 5, 6, 1, 2, 3}))
+    End Sub
+
+    <Test, Order(5)> Public Sub DeleteRemovesTheFilesFromTheServerAndTheRecord()
+        For Each item As ListViewItem In form.lv_Server.Items
+            item.Selected = item.SubItems(1).Text = "one.txt_FS_1.zip"
+        Next
+        Click(form.Button17)
+        Assert.That(File.Exists(Path.Combine(FtpRoot, "one.txt_FS_1.zip")), [Is].False)
+        Assert.That(File.ReadAllText(Path.Combine(DataFolder, "controle_ver.xml")), Does.Not.Contain("one.txt_FS_1.zip").And.Contain("two.zip_FS_2.zip"))
+    End Sub
+
+End Class
