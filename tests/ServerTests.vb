@@ -108,4 +108,15 @@ Public Class ServerTests
         Assert.That(File.ReadAllText(Path.Combine(DataFolder, "controle_ver.xml")), Does.Not.Contain("one.txt_FS_1.zip").And.Contain("two.zip_FS_2.zip"))
     End Sub
 
+    <Test, Order(6)> Public Sub TheSchedulerBacksUpAtTheScheduledTime()
+        File.WriteAllText(Path.Combine(Drive, "Bk", "three.txt"), "third")
+        File.WriteAllLines(Path.Combine(DataFolder, "sched.txt"), {"/:\Bk\three.txt"})
+        File.WriteAllText(Path.Combine(DataFolder, "user.xml"), "<User><Name>demo</Name><Pass>demo123</Pass></User>")
+        Schedule("sched", Date.Now.AddSeconds(5))
+        Using scheduled As frmMain = OpenMain()
+            WaitFor(Function() Directory.GetFiles(FtpRoot, "three.txt_FS_*.zip").Length > 0)
+        End Using
+        Assert.That(Directory.GetFiles(FtpRoot, "three.txt_FS_*.zip"), Has.Length.EqualTo(1))
+    End Sub
+
 End Class
