@@ -11,12 +11,24 @@ source stubs/env.sh
 source stubs/servers.sh
 trap 'kill $SERVER_PIDS 2> /dev/null' EXIT
 console=${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.22.0/tools/nunit3-console.exe
-set +e
-LD_PRELOAD=$WIN32_PRELOAD mono "$console" tests/bin/Debug/Tests.dll --inprocess --domain=Single --workers=0 --noheader --result=run/TestResult.xml "$@"
-status=$?
+rm -f run/TestResult*.xml
+# Each fixture runs in its own Mono process, as each starts the program once; arguments given to
+# this script (e.g. --where) make one run instead.
+status=0
+run() {
+    LD_PRELOAD=$WIN32_PRELOAD timeout 600 mono "$console" tests/bin/Debug/Tests.dll --inprocess --domain=Single \
+        --workers=0 --noheader --result="run/TestResult-$1.xml" "${@:2}" || status=1
+}
+if [ $# -gt 0 ]; then
+    run all "$@"
+else
+    for fixture in $(grep -ho "^Public Class [A-Za-z]*" tests/*.vb | cut -d" " -f3); do
+        run "$fixture" --where "class == Tests.$fixture"
+    done
+fi
 python3 - <<'PY'
-import xml.etree.ElementTree as ET
-r = ET.parse('run/TestResult.xml').getroot()
-print(f"{r.get('passed')} passed, {r.get('failed')} failed")
+import glob, xml.etree.ElementTree as ET
+runs = [ET.parse(f).getroot() for f in glob.glob('run/TestResult-*.xml')]
+print(f"{sum(int(r.get('passed')) for r in runs)} passed, {sum(int(r.get('failed')) for r in runs)} failed")
 PY
 exit $status

@@ -8,6 +8,7 @@ Public Class MainWindowTests
     Private form As frmMain
 
     <OneTimeSetUp> Public Sub Open()
+        If Directory.Exists(DataFolder) Then Directory.Delete(DataFolder, True)
         Directory.CreateDirectory(Path.Combine(Drive, "Docs", "Sub"))
         File.WriteAllText(Path.Combine(Drive, "Docs", "a.txt"), "hello")
         File.WriteAllText(Path.Combine(Drive, "Docs", "Sub", "b.txt"), "world!")

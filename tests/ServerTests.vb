@@ -119,4 +119,17 @@ Public Class ServerTests
         Assert.That(Directory.GetFiles(FtpRoot, "three.txt_FS_*.zip"), Has.Length.EqualTo(1))
     End Sub
 
+    <Test, Order(7)> Public Sub TheLogListsTheBackedUpFiles()
+        Dim names As New List(Of String), widths As New List(Of Integer)
+        form.BeginInvoke(New MethodInvoker(Sub()
+                                               Dim log As frm_log_backup = Application.OpenForms.OfType(Of frm_log_backup)().Single()
+                                               names.AddRange(CType(log.DataGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))))
+                                               widths.AddRange(log.DataGrid1.TableStyles(1).GridColumnStyles.Cast(Of DataGridColumnStyle).Select(Function(c) c.Width))
+                                               log.Close()
+                                           End Sub))
+        Run(Sub() form.MenuItem41.PerformClick())
+        Assert.That(names, Has.Member("/:\Bk\two.zip").And.Member("/:\Bk\three.txt"))
+        Assert.That(widths.Take(6), [Is].EqualTo({300, 110, 110, 110, 110, 140}))
+    End Sub
+
 End Class
