@@ -132,4 +132,30 @@ Public Class ServerTests
         Assert.That(widths.Take(6), [Is].EqualTo({300, 110, 110, 110, 110, 140}))
     End Sub
 
+    <Test, Order(8)> Public Sub CancelDuringABackupEndsTheConnection()
+        Dim data(40000000) As Byte
+        Call New Random(1).NextBytes(data)
+        File.WriteAllBytes(Path.Combine(Drive, "Bk", "big.bin"), data)
+        File.WriteAllLines(Path.Combine(DataFolder, "big.txt"), {"/:\Bk\big.bin"})
+        Schedule("big", Date.Now.AddHours(12))
+        Using main As frmMain = OpenMain()
+            main.TextBox3.Text = "demo"
+            main.TextBox4.Text = "demo123"
+            Dim canceller As New Timer With {.Interval = 200}
+            AddHandler canceller.Tick, Sub()
+                                           Dim status As frm_status = Application.OpenForms.OfType(Of frm_status)().FirstOrDefault(Function(f) f.Visible AndAlso f.lblStatus.Text = "Fazendo o backup...")
+                                           If status IsNot Nothing Then
+                                               canceller.Stop()
+                                               status.Cancel.PerformClick()
+                                           End If
+                                       End Sub
+            canceller.Start()
+            Run(Sub() main.ListView3.Items(0).Selected = True)
+            Run(Sub() main.MenuItem13.PerformClick())
+            Messages.Clear()
+            Run(Sub() main.MenuItem26.PerformClick())
+            Assert.That(Messages, [Is].EqualTo({"Você não está conectado ao servidor."}))
+        End Using
+    End Sub
+
 End Class
