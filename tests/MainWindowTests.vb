@@ -125,4 +125,34 @@ Public Class MainWindowTests
         End If
     End Sub
 
+    <Test, Order(9)> Public Sub IncrementalTabBrowsesAndAddsFolderTrees()
+        Dim doubleClick = Sub() Run(Sub() GetType(frmMain).GetMethod("ListView5_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
+        Dim folders = Function() form.ListView5.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        Click(form.Button19)
+        Dim docs As String = folders().Single(Function(f) f.EndsWith("Docs"))
+        Run(Sub() form.ListView5.Items.Cast(Of ListViewItem).First(Function(i) i.Text = docs).Selected = True)
+        doubleClick()
+        Assert.That(folders(), [Is].EqualTo({"..", docs & "/Sub"}))
+        Run(Sub() form.ListView5.Items(0).Selected = True)
+        doubleClick()
+        Assert.That(folders(), Has.Member(docs))
+        Run(Sub() form.ListView5.Items.Cast(Of ListViewItem).First(Function(i) i.Text = docs).Selected = True)
+        Click(form.Button20)
+        Assert.That(form.ListView6.Items.Cast(Of ListViewItem).Select(Function(i) i.Text), [Is].EqualTo({docs, docs & "/Sub"}))
+    End Sub
+
+    <Test, Order(10)> Public Sub APackageIsEditedAndDeleted()
+        Run(Sub() form.ListView3.Items(0).Selected = True)
+        Run(Sub() form.MenuItem6.PerformClick())
+        Assert.That(form.Label24.Text, [Is].EqualTo("docs"))
+        Assert.That(form.ListView4.Items, Has.Count.EqualTo(2))
+        Run(Sub() form.ListView4.Items(0).Selected = True)
+        Click(form.Button15)
+        Click(form.Button16)
+        Assert.That(File.ReadAllLines(Path.Combine(DataFolder, "docs.txt")), Has.Length.EqualTo(1))
+        Run(Sub() form.MenuItem8.PerformClick())
+        Assert.That(form.ListView3.Items, Has.Count.EqualTo(0))
+        Assert.That(File.ReadAllText(Path.Combine(DataFolder, "extrato.xml")), Does.Not.Contain("docs"))
+    End Sub
+
 End Class
