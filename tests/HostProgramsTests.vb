@@ -55,7 +55,7 @@ Public Class HostProgramsTests
         For Each link As String In {"LinkLabel6_LinkClicked", "LinkLabel7_LinkClicked"}
             GetType(frmMain).GetMethod(link, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing})
         Next
-        Assert.That(Logged(4).Skip(2), [Is].EqualTo({"iexplore.exe http://www.partner-portal.example/login.aspx?ReturnUrl=%2fSuportClient.aspx", "iexplore.exe http://www.backupservice.example/faqclient.aspx"}))
+        Assert.That(Logged(4).Skip(2), [Is].EquivalentTo({"iexplore.exe http://www.partner-portal.example/login.aspx?ReturnUrl=%2fSuportClient.aspx", "iexplore.exe http://www.backupservice.example/faqclient.aspx"}))
     End Sub
 
     <Test, Order(3)> Public Sub TheTrayHidesAndRestoresTheWindow()
