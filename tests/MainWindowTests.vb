@@ -155,4 +155,17 @@ Public Class MainWindowTests
         Assert.That(File.ReadAllText(Path.Combine(DataFolder, "extrato.xml")), Does.Not.Contain("docs"))
     End Sub
 
+    <Test, Order(11)> Public Sub TheFileListFollowsTheDiskAtTheDriveRoot()
+        Run(Sub() form.TabControl2.SelectedTab = form.TabPage6)
+        Run(Sub() form.ExplorerTreeA.SelectedNode = DriveNode().Nodes(0))
+        Run(Sub() form.ExplorerTreeA.SelectedNode = DriveNode())
+        Dim names = Function() form.FileListA.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        File.WriteAllText(Path.Combine(Drive, "new.txt"), "new")
+        WaitFor(Function() names().Any(Function(n) n.EndsWith("new.txt")))
+        Assert.That(names(), Has.Some.EndsWith("new.txt"))
+        File.Delete(Path.Combine(Drive, "new.txt"))
+        WaitFor(Function() Not names().Any(Function(n) n.EndsWith("new.txt")))
+        Assert.That(names(), Has.None.EndsWith("new.txt"))
+    End Sub
+
 End Class
