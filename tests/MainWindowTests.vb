@@ -168,4 +168,18 @@ Public Class MainWindowTests
         Assert.That(names(), Has.None.EndsWith("new.txt"))
     End Sub
 
+    <Test, Order(12)> Public Sub DoubleClickOpensAFolderAndRootGoesUp()
+        Dim docs As TreeNode = DriveNode().Nodes.Cast(Of TreeNode).First(Function(n) n.Text.EndsWith("Docs"))
+        Run(Sub() form.ExplorerTreeA.SelectedNode = docs)
+        Dim names = Function() form.FileListA.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        Dim open = Sub(name As String)
+                       form.FileListA.FocusedItem = form.FileListA.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
+                       Run(Sub() GetType(frmMain).GetMethod("FileListA_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
+                   End Sub
+        open("Sub")
+        Assert.That(names(), [Is].EqualTo({"Root..", "b.txt"}))
+        open("Root..")
+        Assert.That(names(), [Is].EqualTo({"Root..", "Sub", "a.txt"}))
+    End Sub
+
 End Class
