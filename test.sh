@@ -16,7 +16,7 @@ rm -f run/TestResult*.xml
 # this script (e.g. --where) make one run instead.
 status=0
 run() {
-    LD_PRELOAD=$WIN32_PRELOAD timeout 600 mono "$console" tests/bin/Debug/Tests.dll --inprocess --domain=Single \
+    LD_PRELOAD=$WIN32_PRELOAD timeout 300 mono "$console" tests/bin/Debug/Tests.dll --inprocess --domain=Single \
         --workers=0 --noheader --result="run/TestResult-$1.xml" "${@:2}" || status=1
 }
 if [ $# -gt 0 ]; then
@@ -29,6 +29,6 @@ fi
 python3 - <<'PY'
 import glob, xml.etree.ElementTree as ET
 runs = [ET.parse(f).getroot() for f in glob.glob('run/TestResult-*.xml')]
-print(f"{sum(int(r.get('passed')) for r in runs)} passed, {sum(int(r.get('failed')) for r in runs)} failed")
+print(f"{sum(int(r.get('passed') or 0) for r in runs)} passed, {sum(int(r.get('failed') or 0) for r in runs)} failed")
 PY
 exit $status

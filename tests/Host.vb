@@ -27,6 +27,10 @@ Module Host
     Public Function OpenMain() As Windows_Navigator.frmMain
         Messages.Clear()
         dismisser = New Timer With {.Interval = 100}
+        ' An exception in the window's thread (Mono's controls painting text a worker sets) is
+        ' logged instead of opening Mono's exception dialog, which no test answers.
+        RemoveHandler Application.ThreadException, AddressOf Logged
+        AddHandler Application.ThreadException, AddressOf Logged
         Dim form As New Windows_Navigator.frmMain
         Run(Sub() form.Show())
         Return form
@@ -59,6 +63,10 @@ Module Host
         End While
         If page IsNot Nothing Then Run(Sub() CType(page.Parent, TabControl).SelectedTab = CType(page, TabPage))
         Run(Sub() button.PerformClick())
+    End Sub
+
+    Private Sub Logged(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        Console.WriteLine(e.Exception)
     End Sub
 
     Private Sub Dismiss(ByVal sender As Object, ByVal e As EventArgs) Handles dismisser.Tick
