@@ -9,6 +9,10 @@ export FTP_ROOT=$PWD/run/test-ftp
 rm -rf "$WIN32_DRIVE" "$FTP_ROOT"
 source stubs/env.sh
 source stubs/servers.sh
+# Xvfb resets when its last client leaves, and a fixture starting meanwhile finds no display: one
+# idle client holds it for the whole run.
+csharp -e 'LoadAssembly("System.Windows.Forms"); new System.Windows.Forms.Form(); System.Threading.Thread.Sleep(-1);' > /dev/null 2>&1 &
+SERVER_PIDS="$SERVER_PIDS $!"
 trap 'kill $SERVER_PIDS 2> /dev/null' EXIT
 console=${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.22.0/tools/nunit3-console.exe
 rm -f run/TestResult*.xml
