@@ -55,6 +55,11 @@ Module Host
         End While
     End Sub
 
+    ''' <summary>Runs a form's private event handler as its event would (links, double-clicks).</summary>
+    Public Sub Handle(ByVal form As Form, ByVal handler As String, Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing)
+        Run(Sub() form.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {sender, e}))
+    End Sub
+
     ''' <summary>Clicks a button as a user does, on its tab page.</summary>
     Public Sub Click(ByVal button As Button)
         Dim page As Control = button.Parent

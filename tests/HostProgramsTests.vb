@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Windows_Navigator
 
 ' J18 to J21, J23 and U1: the other host programs, through the stand-ins of stubs/ (the commands of
@@ -42,7 +41,7 @@ Public Class HostProgramsTests
         Assert.That(view.ListView3.Items(0).SubItems(1).Text & " " & view.ListView3.Items(0).SubItems(2).Text, [Is].EqualTo("Ana Hello"))
         Assert.That(view.ListView1.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text), [Is].EqualTo({"Bo", "Acme", "555", "bo@acme.test"}))
         Run(Sub() view.ListView2.Items(0).Selected = True)
-        GetType(outExpress).GetMethod("ListView2_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(view, {view.ListView2, EventArgs.Empty})
+        Handle(view, "ListView2_Click", view.ListView2, EventArgs.Empty)
         Assert.That(view.txtBNotes.Text, [Is].EqualTo("buy milk"))
         view.Dispose()
     End Sub
@@ -53,7 +52,7 @@ Public Class HostProgramsTests
         Run(Sub() form.MenuItem2.PerformClick())
         Assert.That(Logged(2)(1), [Is].EqualTo("rundll32.exe shell32.dll,Control_RunDLL sysdm.cpl"))
         For Each link As String In {"LinkLabel6_LinkClicked", "LinkLabel7_LinkClicked"}
-            GetType(frmMain).GetMethod(link, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing})
+            Handle(form, link)
         Next
         Assert.That(Logged(4).Skip(2), [Is].EquivalentTo({"iexplore.exe http://www.partner-portal.example/login.aspx?ReturnUrl=%2fSuportClient.aspx", "iexplore.exe http://www.backupservice.example/faqclient.aspx"}))
     End Sub

@@ -103,20 +103,19 @@ Public Class MainWindowTests
     End Sub
 
     <Test, Order(7)> Public Sub WizardStepsAndCloses()
-        Dim link = Sub(name As String) Run(Sub() GetType(frmMain).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
-        link("LinkLabel2_LinkClicked")
+        Handle(form, "LinkLabel2_LinkClicked")
         Assert.That(form.Label3.Text, Does.StartWith("Select the files from the Explorer"))
         Assert.That(form.LinkLabel3.Visible, [Is].True)
-        link("LinkLabel3_LinkClicked")
+        Handle(form, "LinkLabel3_LinkClicked")
         Assert.That(form.Label3.Text, Does.StartWith("This Wizard will help you"))
         Assert.That(form.LinkLabel3.Visible, [Is].False)
-        link("LinkLabel1_LinkClicked")
+        Handle(form, "LinkLabel1_LinkClicked")
         Assert.That(form.pnWizard.Visible, [Is].False)
     End Sub
 
     <Test, Order(8)> Public Sub StatusBarShowsTheConnection()
         Messages.Clear()
-        Run(Sub() GetType(frmMain).GetMethod("stbar_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
+        Handle(form, "stbar_DoubleClick")
         Dim lan As Boolean = Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces().Any(Function(n) n.OperationalStatus = Net.NetworkInformation.OperationalStatus.Up AndAlso n.NetworkInterfaceType <> Net.NetworkInformation.NetworkInterfaceType.Loopback)
         If lan Then
             Assert.That(Messages.Single(), Does.StartWith("Connect: YES").And.Contains("USE: LAN").And.Contains(">> ON-LINE <<"))
@@ -126,15 +125,14 @@ Public Class MainWindowTests
     End Sub
 
     <Test, Order(9)> Public Sub IncrementalTabBrowsesAndAddsFolderTrees()
-        Dim doubleClick = Sub() Run(Sub() GetType(frmMain).GetMethod("ListView5_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
         Dim folders = Function() form.ListView5.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
         Click(form.Button19)
         Dim docs As String = folders().Single(Function(f) f.EndsWith("Docs"))
         Run(Sub() form.ListView5.Items.Cast(Of ListViewItem).First(Function(i) i.Text = docs).Selected = True)
-        doubleClick()
+        Handle(form, "ListView5_DoubleClick")
         Assert.That(folders(), [Is].EqualTo({"..", docs & "/Sub"}))
         Run(Sub() form.ListView5.Items(0).Selected = True)
-        doubleClick()
+        Handle(form, "ListView5_DoubleClick")
         Assert.That(folders(), Has.Member(docs))
         Run(Sub() form.ListView5.Items.Cast(Of ListViewItem).First(Function(i) i.Text = docs).Selected = True)
         Click(form.Button20)
@@ -174,7 +172,7 @@ Public Class MainWindowTests
         Dim names = Function() form.FileListA.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
         Dim open = Sub(name As String)
                        form.FileListA.FocusedItem = form.FileListA.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
-                       Run(Sub() GetType(frmMain).GetMethod("FileListA_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {Nothing, Nothing}))
+                       Handle(form, "FileListA_DoubleClick")
                    End Sub
         open("Sub")
         Assert.That(names(), [Is].EqualTo({"Root..", "b.txt"}))
