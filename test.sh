@@ -10,10 +10,11 @@ rm -rf "$WIN32_DRIVE" "$FTP_ROOT"
 source stubs/env.sh
 source stubs/servers.sh
 # Xvfb resets when its last client leaves, and a fixture starting meanwhile finds no display: one
-# idle client holds it for the whole run.
-csharp -e 'LoadAssembly("System.Windows.Forms"); new System.Windows.Forms.Form(); System.Threading.Thread.Sleep(-1);' > /dev/null 2>&1 &
+# idle client holds it for the whole run; the fixtures start once it is connected.
+csharp -r:System.Windows.Forms -e 'new System.Windows.Forms.Form(); print("connected"); System.Threading.Thread.Sleep(-1);' > run/idle-client.log 2>&1 &
 SERVER_PIDS="$SERVER_PIDS $!"
 trap 'kill $SERVER_PIDS 2> /dev/null' EXIT
+for i in $(seq 60); do grep -q connected run/idle-client.log && break; sleep 1; done
 console=${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.22.0/tools/nunit3-console.exe
 rm -f run/TestResult*.xml
 # Each fixture runs in its own Mono process, as each starts the program once; arguments given to
