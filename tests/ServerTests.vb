@@ -132,7 +132,25 @@ Public Class ServerTests
         Assert.That(widths.Take(6), [Is].EqualTo({300, 110, 110, 110, 110, 140}))
     End Sub
 
-    <Test, Order(8)> Public Sub CancelDuringABackupEndsTheConnection()
+    <Test, Order(8)> Public Sub BackupNowOfAFolderUploadsEachFileUnderItsName()
+        Directory.CreateDirectory(Path.Combine(Drive, "Fotos"))
+        File.WriteAllText(Path.Combine(Drive, "Fotos", "f1.txt"), "one")
+        File.WriteAllText(Path.Combine(Drive, "Fotos", "f2.txt"), "two")
+        File.WriteAllLines(Path.Combine(DataFolder, "Incremental_fotos.txt"), {"/:\/Fotos"})
+        Schedule("Incremental_fotos", Date.Now.AddHours(12))
+        Using main As frmMain = OpenMain()
+            main.TextBox3.Text = "demo"
+            main.TextBox4.Text = "demo123"
+            Run(Sub() main.ListView3.Items(0).Selected = True)
+            Messages.Clear()
+            Run(Sub() main.MenuItem13.PerformClick())
+        End Using
+        Assert.That(Messages, [Is].Empty)
+        Assert.That(Directory.GetFiles(FtpRoot, "f?.txt_FS_*.zip"), Has.Length.EqualTo(2))
+        Assert.That(Directory.GetFiles(Path.Combine(Drive, "Fotos")), Has.Length.EqualTo(2))
+    End Sub
+
+    <Test, Order(9)> Public Sub CancelDuringABackupEndsTheConnection()
         Dim data(40000000) As Byte
         Call New Random(1).NextBytes(data)
         File.WriteAllBytes(Path.Combine(Drive, "Bk", "big.bin"), data)

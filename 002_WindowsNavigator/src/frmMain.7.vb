@@ -124,13 +124,13 @@ Partial Public Class frmMain
                                             For Each fi In fi2
                                                 'pegando so o nome do arquivo
                                                 Dim Str_rev, Str_copy, str1, Str_aut As String
-                                                Str_rev = StrReverse(fi.FullName)
+                                                Str_rev = StrReverse(fi.FullName.Replace("/"c, "\"c))
                                                 ' Reversing the path and cutting at the first "\"
-                                                ' keeps only the file name. For example,
+                                                ' or "/" keeps only the file name. For example,
                                                 ' "C:\dados\rel.doc" reverses to "cod.ler\sodad\:C",
                                                 ' InStr gives 8, and the result is "rel.doc". A path
-                                                ' without "\" makes Mid throw, because the length
-                                                ' becomes -1.
+                                                ' without "\" or "/" makes Mid throw, because the
+                                                ' length becomes -1.
                                                 Str_rev = Mid(Str_rev, 1, InStr(Str_rev, "\") - 1)
                                                 Str_copy = StrReverse(Str_rev)
 
@@ -237,9 +237,9 @@ Partial Public Class frmMain
                                             Dim casal, Str_copy, str1 As String
                                             casal = L_conta.ReadLine().ToString
                                             'pegando só o nome do arquivo
-                                            Str_copy = StrReverse(casal)
+                                            Str_copy = StrReverse(casal.Replace("/"c, "\"c))
                                             ' The same cut is made on the raw list line. This line
-                                            ' is outside the per-file Try, so a line without "\"
+                                            ' is outside the per-file Try, so a line without "\" or "/"
                                             ' ends the rest of the list through the outer Catch.
                                             Str_copy = Mid(Str_copy, 1, InStr(Str_copy, "\") - 1)
                                             Str_copy = StrReverse(Str_copy)
@@ -400,7 +400,7 @@ Partial Public Class frmMain
                                                                 For Each fi In fi2
                                                                     'pegando so o nome do arquivo
                                                                     Dim Str_rev, Str_copy, str1, Str_aut As String
-                                                                    Str_rev = StrReverse(fi.FullName)
+                                                                    Str_rev = StrReverse(fi.FullName.Replace("/"c, "\"c))
                                                                     Str_rev = Mid(Str_rev, 1, InStr(Str_rev, "\") - 1)
                                                                     Str_copy = StrReverse(Str_rev)
 
@@ -465,8 +465,8 @@ Partial Public Class frmMain
                                                             Dim casal, Str_copy, str1 As String
                                                             casal = L_conta.ReadLine().ToString
                                                             'pegando só o nome do arquivo
-                                                            Str_copy = StrReverse(casal)
-                                                            ' A list line without "\" throws here, outside the
+                                                            Str_copy = StrReverse(casal.Replace("/"c, "\"c))
+                                                            ' A list line without "\" or "/" throws here, outside the
                                                             ' per-file Try, and ends this run through the outer
                                                             ' Catch.
                                                             Str_copy = Mid(Str_copy, 1, InStr(Str_copy, "\") - 1)
@@ -618,7 +618,7 @@ Partial Public Class frmMain
                                                                 For Each fi In fi2
                                                                     'pegando so o nome do arquivo
                                                                     Dim Str_rev, Str_copy, str1, Str_aut As String
-                                                                    Str_rev = StrReverse(fi.FullName)
+                                                                    Str_rev = StrReverse(fi.FullName.Replace("/"c, "\"c))
                                                                     Str_rev = Mid(Str_rev, 1, InStr(Str_rev, "\") - 1)
                                                                     Str_copy = StrReverse(Str_rev)
 
@@ -681,8 +681,8 @@ Partial Public Class frmMain
                                                             Dim casal, Str_copy, str1 As String
                                                             casal = L_conta.ReadLine().ToString
                                                             'pegando só o nome do arquivo
-                                                            Str_copy = StrReverse(casal)
-                                                            ' A list line without "\" throws outside the
+                                                            Str_copy = StrReverse(casal.Replace("/"c, "\"c))
+                                                            ' A list line without "\" or "/" throws outside the
                                                             ' per-file Try and ends this run.
                                                             Str_copy = Mid(Str_copy, 1, InStr(Str_copy, "\") - 1)
                                                             Str_copy = StrReverse(Str_copy)

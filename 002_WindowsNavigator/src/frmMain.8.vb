@@ -142,7 +142,7 @@ Partial Public Class frmMain
                                 For Each File As FileInfo In ndir.GetFiles
 
                                     Dim arqprotegido As String
-                                    arqprotegido = StrReverse(File.FullName)
+                                    arqprotegido = StrReverse(File.FullName.Replace("/"c, "\"c))
                                     arqprotegido = Mid(arqprotegido, 1, (InStr(arqprotegido, "\")) - 1)
                                     arqprotegido = StrReverse(arqprotegido)
 
@@ -207,7 +207,7 @@ Partial Public Class frmMain
 
                             varre = consultar.ReadLine.ToString
                             Dim arqprotegido As String
-                            arqprotegido = StrReverse(varre)
+                            arqprotegido = StrReverse(varre.Replace("/"c, "\"c))
                             arqprotegido = Mid(arqprotegido, 1, (InStr(arqprotegido, "\")) - 1)
                             arqprotegido = StrReverse(arqprotegido)
 
@@ -527,7 +527,7 @@ Partial Public Class frmMain
 
                 python = Mid(resultados.Current.GetAttribute( _
                                    "Name", ""), 1, resultados.Current.GetAttribute( _
-                "Name", "").LastIndexOf("\"))
+                "Name", "").LastIndexOfAny({"\"c, "/"c}))
 
             End While
 
