@@ -697,7 +697,7 @@ Partial Public Class frmMain
         '
         Me.Button1.Location = New System.Drawing.Point(518, 60)
         Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(36, 24)
+        Me.Button1.Size = New System.Drawing.Size(72, 24)
         Me.Button1.TabIndex = 3
         Me.Button1.Text = ">"
         '
@@ -705,7 +705,7 @@ Partial Public Class frmMain
         '
         Me.Button2.Location = New System.Drawing.Point(518, 92)
         Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(36, 24)
+        Me.Button2.Size = New System.Drawing.Size(72, 24)
         Me.Button2.TabIndex = 4
         Me.Button2.Text = "<"
         '
@@ -713,7 +713,7 @@ Partial Public Class frmMain
         '
         Me.Button6.Location = New System.Drawing.Point(518, 124)
         Me.Button6.Name = "Button6"
-        Me.Button6.Size = New System.Drawing.Size(36, 24)
+        Me.Button6.Size = New System.Drawing.Size(72, 24)
         Me.Button6.TabIndex = 5
         Me.Button6.Text = "<<"
         '
@@ -723,9 +723,9 @@ Partial Public Class frmMain
         Me.ListView1.View = System.Windows.Forms.View.Details
         Me.ListView1.MultiSelect = True
         Me.ListView1.FullRowSelect = True
-        Me.ListView1.Location = New System.Drawing.Point(560, 32)
+        Me.ListView1.Location = New System.Drawing.Point(596, 32)
         Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(214, 272)
+        Me.ListView1.Size = New System.Drawing.Size(178, 272)
         Me.ListView1.TabIndex = 6
         '
         'btn_BackPACKAGE
