@@ -1,7 +1,7 @@
 Imports Windows_Navigator
 
-' J18 to J21, J23 and U1: the other host programs, through the stand-ins of stubs/ (the commands of
-' stubs/bin log to STUBS_LOG).
+' J18 to J21, J23, U1 and J2's file opening: the other host programs, through the stand-ins of
+' stubs/ (the commands of stubs/bin log to STUBS_LOG).
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class HostProgramsTests
 
@@ -13,6 +13,8 @@ Public Class HostProgramsTests
         Environment.SetEnvironmentVariable("STUBS_LOG", log)
         Directory.CreateDirectory(DataFolder)
         File.WriteAllLines(Path.Combine(DataFolder, "av.txt"), {"/:\Av\a b.txt", "/:\Av\c.txt"})
+        Directory.CreateDirectory(Path.Combine(Drive, "Av"))
+        File.WriteAllText(Path.Combine(Drive, "Av", "c.txt"), "scan me")
         File.WriteAllText(Path.Combine(DataFolder, "extrato.xml"), "<FRONTSAFECONFIGURATION><PacotePBackup Pacote=""av"" Agendado=""S[0][hr:03:00:00]"" /></FRONTSAFECONFIGURATION>")
         File.Delete(Path.Combine(DataFolder, "lg.xml"))
         form = OpenMain()
@@ -69,6 +71,16 @@ Public Class HostProgramsTests
         File.WriteAllText(Path.Combine(Drive, "Setup", "Disk1", "dorsano.msi"), "")
         UnInstaller.Module1.Main()
         Assert.That(Logged(1)(0), [Is].EqualTo("msiexec /x " & Path.Combine(Environment.CurrentDirectory, "C:\/Setup/Disk1/dorsano.msi")))
+    End Sub
+
+    <Test, Order(5)> Public Sub DoubleClickingAFileStartsItsProgram()
+        Run(Sub() form.TabControl2.SelectedTab = form.TabPage6)
+        Run(Sub() form.ExplorerTreeA.SelectedNode = form.ExplorerTreeA.Nodes(0).Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text.EndsWith("Av")))
+        form.FileListA.FocusedItem = form.FileListA.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "c.txt")
+        Handle(form, "FileListA_DoubleClick")
+        Dim started As String = Logged(1).Single()
+        Assert.That(started, Does.StartWith("start "))
+        Assert.That(File.ReadAllText(started.Substring(6)), [Is].EqualTo("scan me"))
     End Sub
 
 End Class

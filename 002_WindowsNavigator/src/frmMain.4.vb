@@ -527,7 +527,7 @@ Partial Public Class frmMain
         Else
             'Change the cursor to a wait cursor
             Cursor = Cursors.WaitCursor
-            boolIsFolder = File.Exists(arrFileInfo(1))
+            boolIsFolder = File.Exists(arrFileInfo(0) & FileListA.FocusedItem.Text)
 
             If boolIsFolder = blnFound Then
                 'Start the file in the application defined to open its files

@@ -8,6 +8,9 @@
  * 2. The Win32 entry points the program calls (kernel32, shell32, user32, wininet), with the data
  *    layouts its Declare statements give. The library is also found as libkernel32.so,
  *    libshell32.so, libuser32.so, libwininet.so and libWininet.so.
+ * 3. The shell's "open with its program", a plain stand-in: a document on the drive (a path it
+ *    rewrites, naming a regular file without execute bits) passes Mono's access(X_OK) check, and
+ *    when Mono then execs it, the command "start" (stubs/bin) runs with the document's path.
  */
 #define _GNU_SOURCE
 #include <dirent.h>
@@ -94,7 +97,36 @@ FILE *fopen(const char *path, const char *mode)
 
 int stat(const char *path, struct stat *st) { ONE_PATH(int, stat, struct stat *); return real(path, st); }
 int lstat(const char *path, struct stat *st) { ONE_PATH(int, lstat, struct stat *); return real(path, st); }
-int access(const char *path, int m) { ONE_PATH(int, access, int); return real(path, m); }
+
+/* A document on the drive: its real path goes to buf. */
+static int document(const char *path, char *buf)
+{
+    char b[BUF];
+    struct stat st;
+    const char *p = fix(path, b);
+    return p != path && realpath(p, buf) && stat(buf, &st) == 0 && S_ISREG(st.st_mode) && !(st.st_mode & 0111);
+}
+
+int access(const char *path, int m)
+{
+    REAL(int, "access", const char *, int);
+    char b[BUF];
+    if ((m & X_OK) && document(path, b))
+        return real(b, m & ~X_OK);
+    return real(fix(path, b), m);
+}
+
+int execve(const char *path, char *const argv[], char *const envp[])
+{
+    REAL(int, "execve", const char *, char *const *, char *const *);
+    char doc[BUF];
+    if (document(path, doc)) {
+        char *const start[] = {"start", doc, NULL};
+        return execvpe("start", start, envp);
+    }
+    return real(path, argv, envp);
+}
+
 #define ONLY_PATH(ret, name) \
     ret name(const char *path) \
     { \
