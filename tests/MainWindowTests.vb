@@ -52,6 +52,7 @@ Public Class MainWindowTests
     End Sub
 
     <Test, Order(4)> Public Sub WrongPackagesAreRefused()
+        Click(form.Button9)
         Run(Sub() form.RadioButton4.Checked = True)
         form.txtFName.Text = ""
         Click(form.Button9)
@@ -59,7 +60,7 @@ Public Class MainWindowTests
         Click(form.btn_NextPACKAGE)
         form.txtFName.Text = "docs"
         Click(form.btn_NextPACKAGE)
-        Assert.That(Messages, [Is].EqualTo({"Digite um nome para o pacote.", "O nome não pode conter @ ; % ^ | / . ou ,", "Escolha o tipo do pacote."}))
+        Assert.That(Messages, [Is].EqualTo({"Escolha Backup ou Restauração.", "Digite um nome para o pacote.", "O nome não pode conter @ ; % ^ | / . ou ,", "Escolha o tipo do pacote."}))
         Run(Sub() form.RadioButton2.Checked = True)
         Click(form.btn_NextPACKAGE)
         Assert.That(form.TabControl2.SelectedTab, [Is].SameAs(form.TabPage5))
