@@ -5,10 +5,10 @@ Namespace getInfoD
     ''' </summary>
     Public Class enviroument_getDrive
 
-        ' One root per logical drive, named by its first letter as the explorer tree names it (mDrives),
-        ' e.g. "C:\"; Mono's only drive "/" is "/:\".
+        ' One root per drive letter of mDrives, as the explorer tree names it, e.g. "C:\"; Mono's only
+        ' drive "/" is "/:\".
         Public Function GetLogicalDrives() As String()
-            Return System.Environment.GetLogicalDrives().Select(Function(d) Left(d, 1) & ":\").ToArray()
+            Return ftnGetLogicalDriveStrings().Select(Function(letter) letter & ":\").ToArray()
         End Function
 
     End Class
