@@ -12,6 +12,10 @@ Public Class MainWindowTests
         Directory.CreateDirectory(Path.Combine(Drive, "Docs", "Sub"))
         File.WriteAllText(Path.Combine(Drive, "Docs", "a.txt"), "hello")
         File.WriteAllText(Path.Combine(Drive, "Docs", "Sub", "b.txt"), "world!")
+        Directory.CreateDirectory(Path.Combine(Drive, "Big"))
+        Using huge As FileStream = File.Create(Path.Combine(Drive, "Big", "huge.bin"))
+            huge.SetLength(5L * 1024 * 1024 * 1024)
+        End Using
         form = OpenMain()
     End Sub
 
@@ -35,6 +39,8 @@ Public Class MainWindowTests
     <Test, Order(2)> Public Sub SelectingAFolderListsItsFiles()
         Dim docs As TreeNode = DriveNode().Nodes.Cast(Of TreeNode).First(Function(n) n.Text.EndsWith("Docs"))
         Run(Sub() form.TabControl2.SelectedTab = form.TabPage6)
+        Run(Sub() form.ExplorerTreeA.SelectedNode = DriveNode().Nodes.Cast(Of TreeNode).First(Function(n) n.Text.EndsWith("Big")))
+        Assert.That(form.FileListA.Items(1).SubItems(1).Text.Replace(",", "").Replace(".", ""), [Is].EqualTo("5368709120"))
         Run(Sub() form.ExplorerTreeA.SelectedNode = docs)
         Assert.That(form.UNCPath.Text, Does.EndWith("Docs\"))
         Dim names = form.FileListA.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()

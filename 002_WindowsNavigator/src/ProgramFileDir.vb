@@ -49,6 +49,7 @@ Public Class ProgramFileDir
             If (ErrInfo = "" And returnvalue = "") Then
                 ErrInfo = "Nenhum valor encontrado"
             End If
+            If Not (searchkey Is Nothing) Then searchkey.Close()
         End Try
         Return returnvalue
 

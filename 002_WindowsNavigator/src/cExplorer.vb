@@ -41,7 +41,7 @@ Public Class cFileList
         Dim stName As String
         Dim stFolders() As String
         Dim stFiles() As String
-        Dim nLoc(1) As Byte
+        Dim nLoc(1) As Integer
 
         ' These arrays are sized from the Directory calls, and the FindFirstFile pass below then
         ' overwrites them slot by slot.
@@ -89,9 +89,9 @@ Public Class cFileList
                         i(0) += 1
                     Else
                         ' Packs the name, size and attributes with "¬" between them. For example,
-                        ' a.txt with nFileSizeLow 1234 becomes "a.txt¬1,234¬" followed by the
-                        ' attribute text. Only the low 32 bits of the size are used.
-                        stFiles(i(1)) = udtFind.cFileName & "¬" & Format(udtFind.nFileSizeLow, "#,0") & "¬" & _
+                        ' a.txt of 1234 bytes becomes "a.txt¬1,234¬" followed by the attribute
+                        ' text. The size joins its high and low 32 bits.
+                        stFiles(i(1)) = udtFind.cFileName & "¬" & Format(udtFind.nFileSizeHigh * 4294967296L + (udtFind.nFileSizeLow And &HFFFFFFFFL), "#,0") & "¬" & _
                                             ftnAttributes(udtFind.dwFileAttributes)
                         i(1) += 1
                     End If
@@ -155,7 +155,6 @@ Public Class cFileList
                 If UBound(stFiles) >= 0 Then
 
                     Do
-                        ' nLoc is Byte, so a separator found past position 255 overflows.
                         nLoc(0) = InStr(stFiles(i(2)), "¬", CompareMethod.Binary)
                         ' The first "¬" ends the name and the last one starts the attributes. The
                         ' size lies between them.
@@ -302,9 +301,9 @@ Public Class cExplorerTree
             ' The last character of the returned path is dropped before GetAttr.
             enAttributes = GetAttr(Mid(ftnGetUNCExplorerPath(nFound.FullPath), 1, Len(ftnGetUNCExplorerPath(nFound.FullPath)) - 1))
             With nFound
-                ' This is an equality test, not a bit test. A folder that also has hidden, system
-                ' or read-only flags gets the file icons.
-                If enAttributes <> FileAttribute.Directory Then
+                ' A bit test: a folder that also has hidden, system or read-only flags keeps the
+                ' folder icons.
+                If (enAttributes And FileAttribute.Directory) = 0 Then
                     .ImageIndex = 8 'file icon image index
                     .SelectedImageIndex = 10 'file icon image index
                     .ForeColor = Color.LightSteelBlue
@@ -364,6 +363,8 @@ Public Class cExplorerTree
 
                 ftnUniversalRet = FindFirstFile(stFindStr, _
                                                 udtFindFile)
+                ' A child that cannot be searched gets no subfolders.
+                If ftnUniversalRet = -1 Then Continue For
 
                 Do
 
@@ -375,9 +376,9 @@ Public Class cExplorerTree
                             ' This indexes nNode itself through its parent.
                             nFound2 = tnNode.Nodes.Item(nNode.Index).Nodes.Add(udtFindFile.cFileName)
 
-                            ' Only entries with the directory bit get here. Those with any extra
-                            ' flag get the file icons.
-                            If udtFindFile.dwFileAttributes <> FILE_ATTRIBUTE_DIRECTORY Then
+                            ' Only entries with the directory bit get here; a bit test keeps
+                            ' those with extra flags as folders.
+                            If (udtFindFile.dwFileAttributes And FILE_ATTRIBUTE_DIRECTORY) = 0 Then
                                 With nFound2
                                     .ImageIndex = 8 'file icon image index
                                     .SelectedImageIndex = 10 'file icon image index

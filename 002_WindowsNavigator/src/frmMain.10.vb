@@ -80,7 +80,7 @@ Partial Public Class frmMain
             cam = cam.ToUpper
             ' The ".." entry is left out only for the drive roots listed here and for the Program
             ' Files folder with a trailing backslash.
-            If cam <> localiza_cam_com() & "\" And cam <> "D:\" _
+            If cam <> localiza_cam_com().ToUpper & "\" And cam <> "D:\" _
             And cam <> "A:\" And cam <> "B:\" And cam <> "E:\" _
             And cam <> "F:\" And cam <> "G:\" And cam <> "H:\" _
             And cam <> "I:\" And cam <> "L:\" And cam <> "L:\" _
@@ -273,7 +273,7 @@ Partial Public Class frmMain
         Dim sr As StreamWriter
         Try
 
-            ' With no package selected this throws and the whole save is silently skipped.
+            ' With no package selected this throws and the whole save is skipped with the error shown.
             Dim Indice As Integer = ListView3.SelectedIndices(0)
             Dim i As Integer
             ' The package file is rebuilt from scratch under Program Files\VELTALIABackup, one line
@@ -285,7 +285,8 @@ Partial Public Class frmMain
             Next
             sr.Close()
             sr = Nothing
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "DorsaNo :: onLineBackup", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
 
         End Try
@@ -618,14 +619,12 @@ Partial Public Class frmMain
 
     End Function
     Private Sub MenuItem24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem24.Click
-        ' On OK the folder's display name goes to UNCPath, otherwise its FolderPath; MenuItem24
-        ' and MenuItem32 are kept mutually exclusive.
+        ' On OK the folder's path goes to UNCPath, otherwise UNCPath stays; MenuItem24 and
+        ' MenuItem32 are kept mutually exclusive.
         Dim s As DialogResult = folderBrowser1.ShowDialog()
         If s = DialogResult.OK Then
             MessageBox.Show(folderBrowser1.FolderDisplayName)
             MessageBox.Show(folderBrowser1.Title)
-            UNCPath.Text = folderBrowser1.FolderDisplayName
-        Else
             UNCPath.Text = folderBrowser1.FolderPath
         End If
         MenuItem24.Checked = True

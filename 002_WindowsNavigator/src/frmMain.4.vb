@@ -91,7 +91,7 @@ Partial Public Class frmMain
         "", _
         ""}
     Private Compac As New zipar
-    Private WithEvents Client As New FtpConnection
+    Friend WithEvents Client As New FtpConnection
 
     Public Abort As New Thread(New ThreadStart(AddressOf Abortar))
     ''' <summary>
@@ -369,7 +369,9 @@ Partial Public Class frmMain
                 Cursor = Cursors.Default
             End If
         Catch
-
+            Timer1.Enabled = True
+            Timer2.Enabled = True
+            Cursor = Cursors.Default
         End Try
 
     End Sub
@@ -403,7 +405,8 @@ Partial Public Class frmMain
                 Cursor = Cursors.Default
             End If
         Catch
-
+            Timer1.Enabled = True
+            Cursor = Cursors.Default
         End Try
 
     End Sub

@@ -107,9 +107,8 @@ Partial Public Class frmMain
                     End With
                 Next g_CON_VAR
 
-                ' Only the first queued path is compared with the open folder when deciding
-                ' whether to reload the file list.
-                If LCase(ftnStripUNCExtension(m_D_FSW_CREATE(0))) = LCase(ExplorerTreeUNCPathA) Then
+                ' The file list is reloaded when any queued path lies in the open folder.
+                If ftnQueueInOpenFolder(m_D_FSW_CREATE) Then
                     With (FileListA)
                         Timer2.Enabled = False
                         t_FL.subListFiles(ExplorerTreeUNCPathA, FileListA, Nothing, True)
@@ -140,7 +139,7 @@ Partial Public Class frmMain
                     End With
                 Next g_CON_VAR
 
-                If LCase(ftnStripUNCExtension(m_D_FSW_DELETE(0))) = LCase(ExplorerTreeUNCPathA) Then
+                If ftnQueueInOpenFolder(m_D_FSW_DELETE) Then
                     With (FileListA)
                         Timer2.Enabled = False
                         t_FL.subListFiles(ExplorerTreeUNCPathA, FileListA, Nothing, True)
@@ -172,10 +171,10 @@ Partial Public Class frmMain
             End If
 
             If m_F_FSW_CREATE(0) <> Trim("") Then
-                If LCase(ExplorerTreeUNCPathA) = LCase(ftnStripUNCExtension(m_F_FSW_CREATE(0))) Then
+                If ftnQueueInOpenFolder(m_F_FSW_CREATE) Then
                     Cursor = Cursors.WaitCursor
                     With FileListA
-                        If LCase(ExplorerTreeUNCPathA) = LCase(ftnStripUNCExtension(m_F_FSW_CREATE(0))) Then
+                        If ftnQueueInOpenFolder(m_F_FSW_CREATE) Then
                             Timer2.Enabled = False
                             t_FL.subListFiles(ExplorerTreeUNCPathA, FileListA, Nothing, True)
                             m_ITEMS_COUNT(1) = .Items.Count
@@ -186,18 +185,18 @@ Partial Public Class frmMain
                     Cursor = Cursors.Default
                 Else
                     ReDim m_F_FSW_CREATE(0)
-                    ' When the first queued file is outside the open folder, the queue is dropped
-                    ' and the tick ends here. The delete and rename queues then wait for the next
+                    ' When no queued file is in the open folder, the queue is dropped and the
+                    ' tick ends here. The delete and rename queues then wait for the next
                     ' tick.
                     Exit Sub
                 End If
             End If
 
             If m_F_FSW_DELETE(0) <> Trim("") Then
-                If LCase(ExplorerTreeUNCPathA) = LCase(ftnStripUNCExtension(m_F_FSW_DELETE(0))) Then
+                If ftnQueueInOpenFolder(m_F_FSW_DELETE) Then
                     Cursor = Cursors.WaitCursor
                     With FileListA
-                        If LCase(ExplorerTreeUNCPathA) = LCase(ftnStripUNCExtension(m_F_FSW_DELETE(0))) Then
+                        If ftnQueueInOpenFolder(m_F_FSW_DELETE) Then
                             Timer2.Enabled = False
                             t_FL.subListFiles(ExplorerTreeUNCPathA, FileListA, Nothing, True)
                             m_ITEMS_COUNT(1) = .Items.Count
@@ -235,19 +234,30 @@ Partial Public Class frmMain
             End If
 
         Catch exPt As Exception
-            ' Any error is shown in full and the rest of this tick is skipped, so any remaining
-            ' queues wait for the next tick.
+            ' Any error is shown in full and the rest of this tick is skipped. The tree is released
+            ' and the queues are emptied first, so the same error does not come back every tick.
+            ExplorerTreeA.EndUpdate()
+            Cursor = Cursors.Default
+            ReDim m_D_FSW_CREATE(0) : ReDim m_D_FSW_DELETE(0) : ReDim m_D_FSW_RENAME(0)
+            ReDim m_F_FSW_CREATE(0) : ReDim m_F_FSW_DELETE(0) : ReDim m_F_FSW_RENAME(0)
             MessageBox.Show(exPt.ToString)
         End Try
 
     End Sub
 
+    ''' <summary>True when a queued path lies in the folder open in the file list.</summary>
+    Private Function ftnQueueInOpenFolder(ByVal queue() As String) As Boolean
+        Return queue.Any(Function(p) p <> "" AndAlso LCase(ftnStripUNCExtension(p)) = LCase(ExplorerTreeUNCPathA))
+    End Function
+
     Private Sub subDirSystemWatcher(ByVal stPath As String)
 
-        ' No SynchronizingObject is set, so these events arrive on worker threads. The handlers
-        ' only queue paths, and Timer1_Tick applies them to the tree and the file list.
+        ' SynchronizingObject is the form, so these events arrive on the window's thread, as
+        ' Timer1_Tick does. The handlers only queue paths, and Timer1_Tick applies them to the
+        ' tree and the file list.
         Dim m_dirSystemWatcher As New System.IO.FileSystemWatcher()
         With m_dirSystemWatcher
+            .SynchronizingObject = Me
             .Path = stPath
             .IncludeSubdirectories = True
             ' Only folder names are watched. OnDirChanged is wired up but does nothing.
@@ -292,6 +302,7 @@ Partial Public Class frmMain
 
         Dim m_fileSystemWatcher As New System.IO.FileSystemWatcher()
         With m_fileSystemWatcher
+            .SynchronizingObject = Me
             .Path = stPath
             .IncludeSubdirectories = True
             .NotifyFilter = System.IO.NotifyFilters.FileName
@@ -329,7 +340,7 @@ Partial Public Class frmMain
             Case Is = "FileListA"
                 With obFileList
                     m_VISIBLE_ITEM_COUNT(0) = SendMessage(obFileList.Handle, LVM_GETCOUNTPERPAGE, 0, 0)
-                    m_TOP_ITEM_INDEX(0) = .TopItem.Index
+                    m_TOP_ITEM_INDEX(0) = If(.TopItem Is Nothing, 0, .TopItem.Index)
                     ' This holds the icons loaded plus one. Timer2 stops once it reaches the
                     ' marker array length, e.g. 51 for 50 items.
                     m_ITEMS_COUNT(1) = 1
@@ -416,8 +427,8 @@ Partial Public Class frmMain
 #Region "Button1, Button2"
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button1.Click
-        Dim l_ITEM_COUNT As Integer = ListView1.SelectedItems.Count
-        If l_ITEM_COUNT >= 0 Then
+        Dim l_ITEM_COUNT As Integer = FileListA.SelectedItems.Count
+        If l_ITEM_COUNT > 0 Then
             btn_NextPACKAGE.Enabled = True
             Me.TabPage4.Enabled = True
         End If
@@ -532,11 +543,10 @@ Partial Public Class frmMain
 
         folderBrowser1.BrowseFlags = flag
 
+        folderBrowser1.Title = "Por favor selecione a pasta onde você deseja fazer a pesquisa."
+
         If folderBrowser1.ShowDialog(frmMain.NullWindow.Window) Then
         End If
-
-        ' The title is set after ShowDialog returns, so it only shows on the next display.
-        folderBrowser1.Title = "Por favor selecione a pasta onde você deseja fazer a pesquisa."
 
         dialogDisplayed = False
 

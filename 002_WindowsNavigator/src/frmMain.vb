@@ -318,7 +318,7 @@ Partial Public Class frmMain
     Private Const MF_REMOVE As Integer = &H1000
     Private Const MF_DISABLED As Integer = &H2
 
-    Private Declare Function RemoveMenu Lib "user32" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Long) As IntPtr
+    Private Declare Function RemoveMenu Lib "user32" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Integer) As IntPtr
     ''' <summary>
     ''' With bRevert False this returns a handle to the window menu that can then be changed. With
     ''' True the menu is reset to its default and no usable handle is returned.

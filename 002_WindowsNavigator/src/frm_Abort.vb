@@ -21,10 +21,10 @@ Public Class frm_Abort
 
     End Sub
 
-    Private WithEvents Client As New FtpConnection()
+    Private WithEvents Client As FtpConnection = Application.OpenForms.OfType(Of frmMain)().First().Client
     ''' <summary>
-    ''' On load, disconnects and then aborts the form's own FtpConnection, which is created new with
-    ''' each instance of this form.
+    ''' On load, disconnects and then aborts the main window's FtpConnection, ending the transfer it
+    ''' runs.
     ''' </summary>
     Private Sub frm_Abort_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Client.Disconnect()

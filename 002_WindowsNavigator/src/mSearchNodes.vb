@@ -50,7 +50,7 @@ Module mSearchNodes
 
                                 'Get the current attributes of the node targeted.
                                 shAttributes = GetFileAttributes(stCurrentNode(shCurrentNode))
-                                If shAttributes <> &H10 Then
+                                If (shAttributes And &H10) = 0 Then
                                     ' Indexing by shCurrentNode assumes the node had no children
                                     ' before this loop.
                                     .Nodes(shCurrentNode).ForeColor = Color.LightSteelBlue
@@ -97,7 +97,7 @@ Module mSearchNodes
             End If 'If LCase(stPathToSearchFor) = ftnGetUNCExplorerPath(LCase(obCurrentNode.FullPath)) Then
 
             'Call the recursive function to continue through the nodes.
-            Call ftnSearchNodes(stCommand, obCurrentNode, stPathToSearchFor, stPathToAdd)
+            If ftnSearchNodes(stCommand, obCurrentNode, stPathToSearchFor, stPathToAdd) Then Return True
         Next obCurrentNode
 
     End Function

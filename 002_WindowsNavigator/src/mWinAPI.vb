@@ -109,7 +109,7 @@ Module mWinAPI
         Dim dwReserved0 As Integer
         Dim dwReserved1 As Integer
         <VBFixedString(MAX_PATH), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=MAX_PATH)> Public cFileName As String
-        <VBFixedString(MAX_PATH), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=MAX_PATH)> Public cAlternateFileName As String
+        <VBFixedString(14), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=14)> Public cAlternateFileName As String
     End Structure 'Public Structure WIN32_FIND_DATA
 
     'Functions.
@@ -139,8 +139,8 @@ Module mWinAPI
     ''' Returns -1 when the path cannot be read.
     ''' </summary>
     Public Declare Function GetFileAttributes Lib "kernel32" Alias "GetFileAttributesA" (ByVal lpFileName As String) As Integer
-    Public Declare Function GetTickCount Lib "kernel32" () As Long
-    Public Declare Function ImageList_Destroy Lib "comctl32" (ByVal hIml As Long) As Boolean
+    Public Declare Function GetTickCount Lib "kernel32" () As Integer
+    Public Declare Function ImageList_Destroy Lib "comctl32" (ByVal hIml As IntPtr) As Boolean
 
 #End Region
 

@@ -47,19 +47,20 @@ Partial Public Class outExpress
         Dim i As Integer
         Dim itmX As System.Windows.Forms.ListViewItem
         Try
-            olItemContact = CType(olItems.GetFirst(), Outlook.ContactItem)
+            olItemContact = TryCast(olItems.GetFirst(), Outlook.ContactItem)
             ' GetFirst and GetNext walk the same items that Count counts. An item that isn't a
-            ' ContactItem makes CType throw, and the Catch then ends the listing, so later
-            ' contacts are not shown.
+            ' ContactItem, such as a distribution list, is skipped.
             For i = 1 To olFolder.Items.Count
-                itmX = New ListViewItem("", 0)
-                itmX.Checked() = True
-                itmX.SubItems.Add(olItemContact.FullName)
-                itmX.SubItems.Add(olItemContact.CompanyName)
-                itmX.SubItems.Add(olItemContact.MobileTelephoneNumber)
-                itmX.SubItems.Add(olItemContact.Email1Address)
-                ListView1.Items.AddRange(New System.Windows.Forms.ListViewItem() {itmX})
-                olItemContact = CType(olItems.GetNext(), Outlook.ContactItem)
+                If olItemContact IsNot Nothing Then
+                    itmX = New ListViewItem("", 0)
+                    itmX.Checked() = True
+                    itmX.SubItems.Add(olItemContact.FullName)
+                    itmX.SubItems.Add(olItemContact.CompanyName)
+                    itmX.SubItems.Add(olItemContact.MobileTelephoneNumber)
+                    itmX.SubItems.Add(olItemContact.Email1Address)
+                    ListView1.Items.AddRange(New System.Windows.Forms.ListViewItem() {itmX})
+                End If
+                olItemContact = TryCast(olItems.GetNext(), Outlook.ContactItem)
             Next
         Catch
         End Try
@@ -97,11 +98,11 @@ Partial Public Class outExpress
         Try
             ' Doubling each embedded quote keeps a subject containing quotes inside the filter
             ' string. Find returns only the first match, so notes sharing a subject always show
-            ' the first one. With no match, reading Body throws, and the empty Catch leaves the
-            ' previous text in place.
+            ' the first one. With no match, reading Body throws, and the Catch clears the text.
             olItemContact = CType(olItems.Find("[Subject]=""" & Replace(str, """", """""") & """"), Outlook.NoteItem)
             txtBNotes.Text = olItemContact.Body
         Catch
+            txtBNotes.Text = ""
         End Try
 
     End Function
@@ -118,17 +119,19 @@ Partial Public Class outExpress
         Dim i As Integer
         Dim itmX As System.Windows.Forms.ListViewItem
         Try
-            olItemContact = CType(olItems.GetFirst(), Outlook.MailItem)
-            ' The same cast rule applies here: the first inbox item that isn't a MailItem ends the
-            ' listing.
+            olItemContact = TryCast(olItems.GetFirst(), Outlook.MailItem)
+            ' The same rule applies here: an inbox item that isn't a MailItem, such as a meeting
+            ' request, is skipped.
             For i = 1 To olFolder.Items.Count
-                ' The empty first text fills the width-0 first column, so sender and subject land
-                ' under their headers.
-                itmX = New ListViewItem("", 0)
-                itmX.SubItems.Add(olItemContact.SenderName)
-                itmX.SubItems.Add(olItemContact.Subject)
-                ListView3.Items.AddRange(New System.Windows.Forms.ListViewItem() {itmX})
-                olItemContact = CType(olItems.GetNext(), Outlook.MailItem)
+                If olItemContact IsNot Nothing Then
+                    ' The empty first text fills the width-0 first column, so sender and subject
+                    ' land under their headers.
+                    itmX = New ListViewItem("", 0)
+                    itmX.SubItems.Add(olItemContact.SenderName)
+                    itmX.SubItems.Add(olItemContact.Subject)
+                    ListView3.Items.AddRange(New System.Windows.Forms.ListViewItem() {itmX})
+                End If
+                olItemContact = TryCast(olItems.GetNext(), Outlook.MailItem)
             Next
         Catch
         End Try

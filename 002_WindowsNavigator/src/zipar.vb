@@ -9,20 +9,20 @@ Public Class zipar
 
         ' The archive takes the source name plus ".gz", e.g. "a.txt" becomes "a.txt.gz";
         ' File.Create overwrites an existing archive.
-        Dim objGzipStream As Stream = New ICSharpCode.SharpZipLib.GZip.GZipOutputStream(File.Create("C:\VELTALIABackup\" + _
+        Using objGzipStream As Stream = New ICSharpCode.SharpZipLib.GZip.GZipOutputStream(File.Create("C:\VELTALIABackup\" + _
                                       "Temp\" + nome_arquivo & ".gz"))
-        ' path is joined without a separator, so it must end in one, e.g. "C:\dados\".
-        Dim objFileStream As FileStream = File.OpenRead(path + nome_arquivo)
-        tamanho = objFileStream.Length
-        ' VB array bounds are inclusive, so this allocates tamanho + 1 bytes.
-        ReDim buffer(tamanho)
+            ' path is joined without a separator, so it must end in one, e.g. "C:\dados\".
+            Using objFileStream As FileStream = File.OpenRead(path + nome_arquivo)
+                tamanho = objFileStream.Length
+                ' VB array bounds are inclusive, so this allocates tamanho + 1 bytes.
+                ReDim buffer(tamanho)
 
-        objFileStream.Read(buffer, 0, tamanho)
-        objGzipStream.Write(buffer, 0, tamanho)
+                objFileStream.Read(buffer, 0, tamanho)
+                objGzipStream.Write(buffer, 0, tamanho)
 
-        objGzipStream.Flush()
-        objGzipStream.Close()
-        objFileStream.Close()
+                objGzipStream.Flush()
+            End Using
+        End Using
 
     End Sub
 End Class

@@ -185,7 +185,7 @@ typedef struct {
     int64_t ftCreationTime, ftLastAccessTime, ftLastWriteTime;
     int32_t nFileSizeHigh, nFileSizeLow, dwReserved0, dwReserved1;
     char cFileName[260];
-    char cAlternateFileName[260];
+    char cAlternateFileName[14];
 } WIN32_FIND_DATA;
 #pragma pack(pop)
 
@@ -283,7 +283,7 @@ int SHGetFileInfoA(const char *path, int attrs, void *info, int size, int flags)
 int SendMessageA(void *hwnd, int msg, int wparam, int lparam) { return 0; }
 void *GetSystemMenu(void *hwnd, int revert) { return NULL; }
 int GetMenuItemCount(void *menu) { return 0; }
-void *RemoveMenu(void *menu, int position, int64_t flags) { return NULL; }
+void *RemoveMenu(void *menu, int position, unsigned int flags) { return NULL; }
 int DrawMenuBar(void *hwnd) { return 0; }
 
 /* ---- wininet ---- */
