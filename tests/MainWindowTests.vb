@@ -92,6 +92,7 @@ Public Class MainWindowTests
         Assert.That(package.GetAttribute("Pacote"), [Is].EqualTo("docs"))
         Assert.That(package.GetAttribute("Agendado"), [Is].EqualTo("S[1][3][hr:14:30:00]"))
         Assert.That(form.ListView3.Items(0).SubItems(1).Text, [Is].EqualTo("docs"))
+        Assert.That(File.ReadAllText(Path.Combine(DataFolder, "user.xml")), Does.Contain("ana").And.Not.Contain("secret"))
     End Sub
 
     <Test, Order(6)> Public Sub LanguageRelabelsAndIsRemembered()
@@ -106,6 +107,7 @@ Public Class MainWindowTests
         Dim again As frmMain = OpenMain()
         Assert.That(again.TabPage5.Text, [Is].EqualTo("Schedule"))
         Assert.That(again.ListView3.Items(0).SubItems(1).Text, [Is].EqualTo("docs"))
+        Assert.That(again.TextBox4.Text, [Is].EqualTo("secret"))
         again.Dispose()
     End Sub
 

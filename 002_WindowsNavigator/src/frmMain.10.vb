@@ -326,19 +326,19 @@ Partial Public Class frmMain
             ' The ".." navigation entry is not a protected file, so there is nothing to remove.
             If nome_file = ".." Then Exit Function
 
-            Dim reader As New Xml.XmlTextReader(localiza_cam_com() & "\VELTALIABackup\" & "controle_ver.xml")
+            Dim reader As New System.Xml.XmlTextReader(localiza_cam_com() & "\VELTALIABackup\" & "controle_ver.xml")
             ' With no resolver, DTDs and external entities referenced by the file are not fetched.
             reader.XmlResolver = Nothing
             Dim doc As New System.Xml.XmlDocument
 
             doc.Load(reader)
             reader.Close()
-            Dim temp As Xml.XmlNode = doc.SelectSingleNode("/FS_CONTROLE_VER_BACKUP/arquivos")
-            ' The name sits inside single quotes in the XPath, so it must not contain an
-            ' apostrophe. "//arq" searches the whole document, but RemoveChild only accepts a
+            Dim temp As System.Xml.XmlNode = doc.SelectSingleNode("/FS_CONTROLE_VER_BACKUP/arquivos")
+            ' The name sits inside double quotes in the XPath, which a file name cannot contain.
+            ' "//arq" searches the whole document, but RemoveChild only accepts a
             ' direct child of arquivos; no match or a deeper match throws, the error is swallowed
             ' and the file is not saved.
-            Dim alvo As Xml.XmlNode = temp.SelectSingleNode("//arq[@ProtectedFile='" & nome_file & "']")
+            Dim alvo As System.Xml.XmlNode = temp.SelectSingleNode("//arq[@ProtectedFile=""" & nome_file & """]")
             temp.RemoveChild(alvo)
 
             doc.Save(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
@@ -350,16 +350,16 @@ Partial Public Class frmMain
     End Function
     Function extrato_exclui(ByVal nome_file As String) As Object
 
-        Dim reader As New Xml.XmlTextReader(localiza_cam_com() & "\VELTALIABackup\" & "extrato.xml")
+        Dim reader As New System.Xml.XmlTextReader(localiza_cam_com() & "\VELTALIABackup\" & "extrato.xml")
         reader.XmlResolver = Nothing
         Dim doc As New System.Xml.XmlDocument
 
         doc.Load(reader)
         reader.Close()
-        Dim temp As Xml.XmlNode = doc.SelectSingleNode("/FRONTSAFECONFIGURATION")
+        Dim temp As System.Xml.XmlNode = doc.SelectSingleNode("/FRONTSAFECONFIGURATION")
         ' Same lookup as in localiza_exclui but with no Try: a missing file, an apostrophe in the
         ' name or no matching package throws to the caller.
-        Dim alvo As Xml.XmlNode = temp.SelectSingleNode("//PacotePBackup[@Pacote='" & nome_file & "']")
+        Dim alvo As System.Xml.XmlNode = temp.SelectSingleNode("//PacotePBackup[@Pacote='" & nome_file & "']")
         temp.RemoveChild(alvo)
 
         doc.Save(localiza_cam_com() & "\VELTALIABackup\extrato.xml")

@@ -567,14 +567,14 @@ Partial Public Class frmMain
         appSettingsNode.AppendChild(customSetting)
         Dim customSetting2 As XmlElement = Xml.CreateElement("add")
         customSetting2.SetAttribute("key", "Senha")
-        customSetting2.SetAttribute("value", TextBox4.Text)
+        customSetting2.SetAttribute("value", Proteger(TextBox4.Text))
         appSettingsNode.AppendChild(customSetting2)
         Xml.Save(configFile)
 
     End Sub
     Public Sub remov_Elm_AS(ByVal el As String)
         Try
-            Dim objXmlElm As XmlNode = Xml.SelectSingleNode("appSettings")
+            Dim objXmlElm As XmlNode = Xml.SelectSingleNode("//configuration/appSettings")
             If objXmlElm Is Nothing Then
                 MessageBox.Show("Nada q foda")
             End If

@@ -339,6 +339,7 @@ Partial Public Class frmMain
                     i = i + 1
                 End If
             End While
+            xmlReader.Close()
         End If
     End Sub
     Sub Save_Pass()
@@ -356,7 +357,7 @@ Partial Public Class frmMain
         xmlWrite.WriteComment("user - Dratato - backup - DorsaNo")
         xmlWrite.WriteStartElement("User")
         xmlWrite.WriteElementString("Name", String.Format("{0}", TextBox5.Text))
-        xmlWrite.WriteElementString("Pass", String.Format("{0}", TextBox6.Text))
+        xmlWrite.WriteElementString("Pass", Proteger(TextBox6.Text))
         xmlWrite.WriteEndElement()
         xmlWrite.Close()
     End Sub
@@ -374,14 +375,29 @@ Partial Public Class frmMain
                         TextBox5.Text = xmlReader.Value
                         TextBox3.Text = xmlReader.Value
                     ElseIf i = 2 Then
-                        TextBox6.Text = xmlReader.Value
-                        TextBox4.Text = xmlReader.Value
+                        TextBox6.Text = Desproteger(xmlReader.Value)
+                        TextBox4.Text = TextBox6.Text
                     End If
                     i = i + 1
                 End If
             End While
+            xmlReader.Close()
         End If
     End Sub
+    ''' <summary>
+    ''' The password is kept encrypted for the Windows user (DPAPI), as Base64. A value that does
+    ''' not decrypt for this user reads as empty.
+    ''' </summary>
+    Shared Function Proteger(ByVal texto As String) As String
+        Return Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(texto), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+    Shared Function Desproteger(ByVal texto As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(texto), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is System.Security.Cryptography.CryptographicException
+            Return ""
+        End Try
+    End Function
     Sub Save_Bac_Package()
         Dim agen As String
         If rdDia.Checked = True Then
