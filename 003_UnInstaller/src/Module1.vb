@@ -2,6 +2,7 @@ Imports System.IO
 
 Module Module1
     Dim Processo As New System.Diagnostics.Process
+    Dim Encontrado As Boolean
     <STAThread()>
     Sub Main()
         Console.Write("DorsaNo :: OnLineBackup - UnInstaller")
@@ -22,13 +23,15 @@ Module Module1
                 ' Quotes keep a path with spaces as one msiexec argument; Start returns without
                 ' waiting for the uninstall.
                 System.Diagnostics.Process.Start("msiexec", "/x " & Chr(34) & arquivo.FullName.ToString() & Chr(34))
+                Encontrado = True
                 Return
             Next
             ' Reached only when this folder holds no match; an unreadable folder skips just its
-            ' own branch.
+            ' own branch. The search ends at the first package found.
             Cam_Arquivos = System.IO.Directory.GetDirectories(cam)
             For Each arq_Cam In Cam_Arquivos
                 Localizar_Arquivo(arq_Cam)
+                If Encontrado Then Return
             Next
         Catch ex As Exception
         End Try
