@@ -62,7 +62,15 @@ Public Class ServerTests
         Assert.That(Messages, [Is].EqualTo({"Você não está conectado ao servidor."}))
     End Sub
 
-    <Test, Order(2)> Public Sub BackupNowUploadsTheEncryptedZipsAndRecordsThem()
+    <Test, Order(2)> Public Sub ABackupWithAWrongPasswordSendsAndRecordsNothing()
+        Run(Sub() form.ListView3.Items(0).Selected = True)
+        Messages.Clear()
+        Run(Sub() form.MenuItem13.PerformClick())
+        Assert.That(Messages, [Is].EqualTo({"Você não está conectado ao servidor."}))
+        Assert.That(File.ReadAllText(Path.Combine(DataFolder, "controle_ver.xml")), Does.Not.Contain("<arq "))
+    End Sub
+
+    <Test, Order(3)> Public Sub BackupNowUploadsTheEncryptedZipsAndRecordsThem()
         Connect("demo123")
         Assert.That(form.StatusBarPanel2.Text, [Is].EqualTo("Cota: 102400KB"), String.Join("|", Messages))
         Assert.That(form.txtReturn.Text, Does.Contain("230 Login successful."))
@@ -82,14 +90,26 @@ Public Class ServerTests
         Assert.That(Messages, [Is].EqualTo({"Você não está conectado ao servidor."}))
     End Sub
 
-    <Test, Order(3)> Public Sub ActiveModeListsTheBackupsWithTheirFolder()
+    <Test, Order(4)> Public Sub AFileTheServerRefusesIsNotRecordedAsSent()
+        Directory.CreateDirectory(Path.Combine(FtpRoot, "one.txt_FS_4.zip"))
+        File.SetLastWriteTime(Path.Combine(Drive, "Bk", "one.txt"), Date.Now.AddMinutes(1))
+        Run(Sub() form.ListView3.Items(0).Selected = True)
+        Messages.Clear()
+        Run(Sub() form.MenuItem13.PerformClick())
+        WaitFor(Function() File.ReadAllText(Path.Combine(FtpRoot, "controle_ver.xml")).Contains("gone.txt_FS_4.zip"))
+        Directory.Delete(Path.Combine(FtpRoot, "one.txt_FS_4.zip"))
+        Assert.That(Messages.Single(), Does.StartWith("erro::"))
+        Assert.That(File.ReadAllText(Path.Combine(DataFolder, "controle_ver.xml")), Does.Not.Contain("""one.txt_FS_4.zip"""))
+    End Sub
+
+    <Test, Order(5)> Public Sub ActiveModeListsTheBackupsWithTheirFolder()
         Run(Sub() form.MenuItem30.PerformClick())
         Connect("demo123")
         Assert.That(ServerRows().First(), [Is].EqualTo("..;..;.."))
         Assert.That(ServerRows(), [Is].EquivalentTo({"..;..;..", "one.txt_FS_1.zip;192;/:\Bk", "two.zip_FS_2.zip;32;/:\Bk"}))
     End Sub
 
-    <Test, Order(4)> Public Sub DownloadWritesTheDecryptedZipsIntoTheOriginFolder()
+    <Test, Order(6)> Public Sub DownloadWritesTheDecryptedZipsIntoTheOriginFolder()
         For Each item As ListViewItem In form.lv_Server.Items
             item.Selected = item.Index > 0
         Next
@@ -99,7 +119,7 @@ Public Class ServerTests
         Assert.That(File.ReadAllBytes(Path.Combine(received, "two.zip.zip")), [Is].EqualTo(New Byte() {80, 75, 5, 6, 1, 2, 3}))
     End Sub
 
-    <Test, Order(5)> Public Sub DeleteRemovesTheFilesFromTheServerAndTheRecord()
+    <Test, Order(7)> Public Sub DeleteRemovesTheFilesFromTheServerAndTheRecord()
         For Each item As ListViewItem In form.lv_Server.Items
             item.Selected = item.SubItems(1).Text = "one.txt_FS_1.zip"
         Next
@@ -108,18 +128,24 @@ Public Class ServerTests
         Assert.That(File.ReadAllText(Path.Combine(DataFolder, "controle_ver.xml")), Does.Not.Contain("one.txt_FS_1.zip").And.Contain("two.zip_FS_2.zip"))
     End Sub
 
-    <Test, Order(6)> Public Sub TheSchedulerBacksUpAtTheScheduledTime()
+    <Test, Order(8)> Public Sub TheSchedulerBacksUpAtTheScheduledTime()
         File.WriteAllText(Path.Combine(Drive, "Bk", "three.txt"), "third")
         File.WriteAllLines(Path.Combine(DataFolder, "sched.txt"), {"/:\Bk\three.txt"})
-        File.WriteAllText(Path.Combine(DataFolder, "user.xml"), "<User><Name>demo</Name><Pass>demo123</Pass></User>")
-        Schedule("sched", Date.Now.AddSeconds(5))
+        File.WriteAllText(Path.Combine(DataFolder, "user.xml"), "<User><Name>demo</Name><Pass>" & frmMain.Proteger("demo123") & "</Pass></User>")
+        Directory.CreateDirectory(Path.Combine(Drive, "Inc"))
+        File.WriteAllText(Path.Combine(Drive, "Inc", "four.txt"), "fourth")
+        File.WriteAllLines(Path.Combine(DataFolder, "Incremental_inc.txt"), {"/:\Inc"})
+        Dim time As String = Date.Now.AddSeconds(5).ToLongTimeString()
+        File.WriteAllText(Path.Combine(DataFolder, "extrato.xml"), "<FRONTSAFECONFIGURATION><PacotePBackup Pacote=""sched"" Agendado=""D[Exclusivo][hr:" & time & "]"" /><PacotePBackup Pacote=""Incremental_inc"" Agendado=""D[Exclusivo][hr:" & time & "]"" /></FRONTSAFECONFIGURATION>")
         Using scheduled As frmMain = OpenMain()
-            WaitFor(Function() Directory.GetFiles(FtpRoot, "three.txt_FS_*.zip").Length > 0)
+            WaitFor(Function() File.Exists(Path.Combine(FtpRoot, "controle_ver.xml")) AndAlso File.ReadAllText(Path.Combine(FtpRoot, "controle_ver.xml")).Contains("four.txt"))
         End Using
         Assert.That(Directory.GetFiles(FtpRoot, "three.txt_FS_*.zip"), Has.Length.EqualTo(1))
+        Assert.That(Directory.GetFiles(FtpRoot, "four.txt_FS_*.zip"), Has.Length.EqualTo(1))
+        Assert.That(File.ReadAllText(Path.Combine(FtpRoot, "controle_ver.xml")), Does.Contain("four.txt"))
     End Sub
 
-    <Test, Order(7)> Public Sub TheLogListsTheBackedUpFiles()
+    <Test, Order(9)> Public Sub TheLogListsTheBackedUpFiles()
         Dim names As New List(Of String), widths As New List(Of Integer)
         form.BeginInvoke(New MethodInvoker(Sub()
                                                Dim log As frm_log_backup = Application.OpenForms.OfType(Of frm_log_backup)().Single()
@@ -132,7 +158,7 @@ Public Class ServerTests
         Assert.That(widths.Take(6), [Is].EqualTo({300, 110, 110, 110, 110, 140}))
     End Sub
 
-    <Test, Order(8)> Public Sub BackupNowOfAFolderUploadsEachFileUnderItsName()
+    <Test, Order(10)> Public Sub BackupNowOfAFolderUploadsEachFileUnderItsName()
         Directory.CreateDirectory(Path.Combine(Drive, "Fotos"))
         File.WriteAllText(Path.Combine(Drive, "Fotos", "f1.txt"), "one")
         File.WriteAllText(Path.Combine(Drive, "Fotos", "f2.txt"), "two")
@@ -150,7 +176,7 @@ Public Class ServerTests
         Assert.That(Directory.GetFiles(Path.Combine(Drive, "Fotos")), Has.Length.EqualTo(2))
     End Sub
 
-    <Test, Order(9)> Public Sub CancelDuringABackupEndsTheConnection()
+    <Test, Order(11)> Public Sub CancelDuringABackupEndsTheConnection()
         Dim data(40000000) As Byte
         Call New Random(1).NextBytes(data)
         File.WriteAllBytes(Path.Combine(Drive, "Bk", "big.bin"), data)
@@ -160,16 +186,25 @@ Public Class ServerTests
             main.TextBox3.Text = "demo"
             main.TextBox4.Text = "demo123"
             Dim canceller As New Timer With {.Interval = 200}
+            Dim running As Boolean
             AddHandler canceller.Tick, Sub()
                                            Dim status As frm_status = Application.OpenForms.OfType(Of frm_status)().FirstOrDefault(Function(f) f.Visible AndAlso f.lblStatus.Text = "Fazendo o backup...")
                                            If status IsNot Nothing Then
                                                canceller.Stop()
+                                               running = main.tAgora.IsAlive
                                                status.Cancel.PerformClick()
                                            End If
                                        End Sub
             canceller.Start()
             Run(Sub() main.ListView3.Items(0).Selected = True)
             Run(Sub() main.MenuItem13.PerformClick())
+            Assert.That(running, [Is].True)
+            Dim until As Date = Date.Now.AddSeconds(2)
+            While main.tAgora.IsAlive AndAlso Date.Now < until
+                Run(Sub() Threading.Thread.Sleep(10))
+            End While
+            Assert.That(main.tAgora.IsAlive, [Is].False, "the backup goes on after Cancel")
+            Assert.That(Directory.GetFiles(FtpRoot, "big.bin_FS_*.zip"), [Is].Empty)
             Messages.Clear()
             Run(Sub() main.MenuItem26.PerformClick())
             Assert.That(Messages, [Is].EqualTo({"Você não está conectado ao servidor."}))

@@ -129,7 +129,7 @@ Partial Public Class frmMain
 
                                         lv_Server.Items.AddRange(New System.Windows.Forms.ListViewItem() {itemX})
                                         If (Client.GetDirectoryListing().Item(i).IsDirectory And i <> 1) Then
-                                            lv_Server.Items.Item(i - 1).ForeColor = System.Drawing.Color.IndianRed
+                                            itemX.ForeColor = System.Drawing.Color.IndianRed
                                         End If
                                     End If
 
@@ -212,12 +212,12 @@ Partial Public Class frmMain
             If Client.IsConnected = False Then
                 Conf_language()
                 StatusBarPanel1.Text = m_ResourceManager.GetString("stBT")
-                ' A new thread is created whenever tConn is not running, so tConn itself is
-                ' started only while alive.
+                ' A new thread is kept in tConn whenever it is not running; while it runs, another
+                ' click starts nothing.
                 If tConn.IsAlive = False Then
-                    Dim tConnect As New System.Threading.Thread(AddressOf Conectar) : tConnect.IsBackground = True : tConnect.Start()
+                    tConn = New System.Threading.Thread(AddressOf Conectar) : tConn.IsBackground = True : tConn.Start()
                 Else
-                    tConn.IsBackground = True : tConn.Start()
+                    tConn.IsBackground = True
                 End If
 
                 StOperacao(56, m_ResourceManager.GetString("msg05"))
@@ -250,7 +250,7 @@ Partial Public Class frmMain
 
                 ' Resetting the result keeps a later dialog from acting on the same abort.
                 LoginResult = Windows.Forms.DialogResult.None
-                If tAgora.IsAlive = False Then
+                If tAgora.IsAlive Then
                     Abortar1()
 
                     If tAgora.ThreadState = Threading.ThreadState.Running Then
@@ -311,9 +311,9 @@ Partial Public Class frmMain
             Dim arquivos() As System.IO.FileInfo
             Dim rn As String
             Dim rf As String
-            ' The date and time parts are not zero-padded, so 9:05:02 contributes "952" to the
+            ' The date and time parts are zero-padded, so 9:05:02 contributes "090502" to the
             ' folder name.
-            directs = System.DateTime.Today.Year.ToString & System.DateTime.Now.Month.ToString & System.DateTime.Now.Day.ToString & "_" & System.DateTime.Now.Hour.ToString & System.DateTime.Now.Minute.ToString & System.DateTime.Now.Second.ToString
+            directs = System.DateTime.Now.ToString("yyyyMMdd_HHmmss")
             If Client.GetDirectoryListCount = 0 Then
                 MessageBox.Show("Dont Have backups in Server.")
             Else
@@ -341,12 +341,14 @@ Partial Public Class frmMain
                 For Each x In arquivos
 
                     ' The output name is the part before the last "_FS" plus ".zip", so
-                    ' "docs_FS01" becomes "docs.zip". Every file here must contain "_FS", because
-                    ' LastIndexOf returns -1 otherwise and Substring raises.
-                    cripto_f.DecryptData(x.FullName, x.FullName.Substring(0, x.FullName.LastIndexOf("_FS")) & ".zip")
-                    ' Removing the encrypted copy leaves only the decrypted .zip in the dated
-                    ' folder.
-                    x.Delete()
+                    ' "docs_FS_1.zip" becomes "docs.zip". Files without "_FS_", such as the
+                    ' control file, are left as they are.
+                    If x.FullName.LastIndexOf("_FS_") >= 0 Then
+                        cripto_f.DecryptData(x.FullName, x.FullName.Substring(0, x.FullName.LastIndexOf("_FS")) & ".zip")
+                        ' Removing the encrypted copy leaves only the decrypted .zip in the dated
+                        ' folder.
+                        x.Delete()
+                    End If
                 Next
 
                 StOperacao(0, "", 1)
@@ -415,12 +417,12 @@ Partial Public Class frmMain
                 If x = DialogResult.Yes Then
                     Try
 
-                        ' The same pattern applies to tRest: a fresh thread runs Restaurar unless
-                        ' tRest is alive.
+                        ' The same pattern applies to tRest: a fresh thread, kept in tRest, runs
+                        ' Restaurar unless tRest is alive.
                         If tRest.IsAlive = False Then
-                            Dim tRest As New System.Threading.Thread(AddressOf Restaurar) : tRest.IsBackground = True : tRest.Start()
+                            tRest = New System.Threading.Thread(AddressOf Restaurar) : tRest.IsBackground = True : tRest.Start()
                         Else
-                            tRest.IsBackground = True : tRest.Start()
+                            tRest.IsBackground = True
                         End If
 
 
@@ -450,8 +452,6 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        ' A value of 2 is ThreadPriority.Normal.
-        tAgora.Priority = 2
         ProgressBar1.Parent = stbar
 
         With ProgressBar1
@@ -462,6 +462,7 @@ Partial Public Class frmMain
         End With
         StatusBarPanel1.Text = ""
 
+        RemoveHandler Timer4.Tick, AddressOf stCorrido
         AddHandler Timer4.Tick, AddressOf stCorrido
         Timer4.Interval = 500
         Timer4.Enabled = True
@@ -469,11 +470,12 @@ Partial Public Class frmMain
         ProgressBar1.Visible = True
         Try
             If tAgora.IsAlive = False Then
-                Dim tAgoraX As New System.Threading.Thread(AddressOf Backup_now) : tAgoraX.IsBackground = True : tAgoraX.Start()
+                ' A value of 2 is ThreadPriority.Normal.
+                tAgora = New System.Threading.Thread(AddressOf Backup_now) : tAgora.IsBackground = True : tAgora.Priority = 2 : tAgora.Start()
                 Conf_language()
                 StOperacao(88, m_ResourceManager.GetString("msg15"))
             Else
-                tAgora.IsBackground = True : tAgora.Start()
+                tAgora.IsBackground = True
                 Conf_language()
                 StOperacao(88, m_ResourceManager.GetString("msg15"))
             End If

@@ -18,12 +18,14 @@ Partial Public Class frmMain
         TEMP1 = "["
         vvw = 0
         Try
-            ' A missing or unreadable extrato.xml is ignored here, but Tables(0) below then throws
-            ' and the loop ends in its first pass. Schedules are read only once, so later edits to
+            ' A missing or unreadable extrato.xml leaves no table, and the method ends below.
+            ' Schedules are read only once, so later edits to
             ' the file are not seen while this method runs.
             tabela1.ReadXml(localiza_cam_com() & "\VELTALIABackup\extrato.xml")
         Catch
         End Try
+        ' With no schedule (no package yet) there is nothing to poll.
+        If tabela1.Tables.Count = 0 Then Exit Sub
         Try
             ' While (1) converts to True. The loop ends only through Exit Sub or an exception
             ' reaching the outer Catch.
@@ -70,9 +72,8 @@ Partial Public Class frmMain
                                     If Not (InternetGetConnectedState(conexao, 0)) Then
                                         If mlConnection = 0 Then
                                             resultado = InternetDial(Handle, "My Connection", INTERNET_DIAL_UNATTENDED, mlConnection, 0)
-                                            ' Exit Sub leaves the whole method, not just this run,
-                                            ' so a failed dial stops all further scheduled checks.
-                                            If resultado <> 0 Then Exit Sub
+                                            ' A failed dial skips this run; later checks go on.
+                                            If resultado <> 0 Then L_conta.Close() : Continue For
                                             mserver = New Process
                                             mserver.Start("iexplore", "http://203.0.113.10/speedywebapp/servlet/logon?CPURL=http://www.vendor.example/&opcion=internet")
                                         End If
@@ -99,10 +100,12 @@ Partial Public Class frmMain
                                     End If
                                 Catch
                                     ' Conf_language runs before m_ResourceManager is read for the
-                                    ' message. After this Catch the file loop still runs, so each
-                                    ' upload then fails inside its own handler.
+                                    ' message. After this Catch the run is skipped, so no file is
+                                    ' recorded as sent.
                                     Conf_language()
                                     MessageBox.Show(m_ResourceManager.GetString("msg01"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, CType(WM_CLOSE, MessageBoxIcon))
+                                    L_conta.Close()
+                                    Continue For
                                 End Try
                                 ' Lists whose name starts with "Incremental_" hold one folder per
                                 ' line. Any other list holds one file path per line.
@@ -145,9 +148,7 @@ Partial Public Class frmMain
                                                     ' and resolves to whole seconds.
                                                     Case fi.LastWriteTime.ToString
                                                     Case Else
-                                                        ' The record is written here, before the archive is
-                                                        ' built or sent.
-                                                        Criar(fi, "Efetuado Com Sucesso")
+                                                        ' The record is written once the file is sent.
                                                         Dim pontoDeInicio, pontoDeSaida As Integer
                                                         pontoDeInicio = fi.FullName.LastIndexOf(".")
                                                         pontoDeSaida = pontoDeInicio + 1
@@ -158,41 +159,32 @@ Partial Public Class frmMain
                                                         ' and the first three characters of the path are
                                                         ' taken.
                                                         Str_aut = Mid(fi.FullName, pontoDeSaida + 1, 3)
-                                                        Select Case Str_aut
-                                                            ' Sources that are already .zip are not compressed
-                                                            ' again. The later branches encrypt them directly
-                                                            ' and never delete them.
-                                                            Case "zip"
-                                                            Case Else
-                                                                Dim NomeDoArquivo As String = fi.FullName & ".zip"
-                                                                ' File.Create replaces any file already named
-                                                                ' <path>.zip beside the source. The folder must be
-                                                                ' writable, because both temporary files are written
-                                                                ' next to the original.
-                                                                Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
-                                                                ' 9 is SharpZipLib's highest deflate level.
-                                                                oStream.SetLevel(9)
-                                                                ' The entry uses only the bare file name, so the
-                                                                ' archive holds no folder path.
-                                                                Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
-                                                                oStream.PutNextEntry(oZipEntry)
-                                                                Dim oFileStream As FileStream = File.OpenRead(fi.FullName)
-                                                                ' Length is a Long. Assigning it to Int32 throws
-                                                                ' OverflowException for files above 2,147,483,647
-                                                                ' bytes, and the whole file is held in memory.
-                                                                Dim nFileLength As Int32 = oFileStream.Length
-                                                                ' A Visual Basic array bound is the upper index, so
-                                                                ' the buffer has nFileLength + 1 elements. Only
-                                                                ' nFileLength bytes are read and written.
-                                                                Dim bBuffer(nFileLength) As Byte
-                                                                oFileStream.Read(bBuffer, 0, nFileLength)
-                                                                oFileStream.Close()
-                                                                oStream.Write(bBuffer, 0, nFileLength)
-                                                                oStream.Finish()
-                                                                oStream.Close()
-                                                        End Select
-
                                                         Try
+                                                            Select Case Str_aut
+                                                                ' Sources that are already .zip are not compressed
+                                                                ' again. The later branches encrypt them directly
+                                                                ' and never delete them.
+                                                                Case "zip"
+                                                                Case Else
+                                                                    Dim NomeDoArquivo As String = fi.FullName & ".zip"
+                                                                    ' File.Create replaces any file already named
+                                                                    ' <path>.zip beside the source. The folder must be
+                                                                    ' writable, because both temporary files are written
+                                                                    ' next to the original.
+                                                                    Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
+                                                                    ' 9 is SharpZipLib's highest deflate level.
+                                                                    oStream.SetLevel(9)
+                                                                    ' The entry uses only the bare file name, so the
+                                                                    ' archive holds no folder path.
+                                                                    Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
+                                                                    oStream.PutNextEntry(oZipEntry)
+                                                                    Dim oFileStream As FileStream = File.OpenRead(fi.FullName)
+                                                                    ' The file is copied in blocks, so any size fits.
+                                                                    oFileStream.CopyTo(oStream)
+                                                                    oFileStream.Close()
+                                                                    oStream.Finish()
+                                                                    oStream.Close()
+                                                            End Select
                                                             Select Case Str_aut
                                                                 Case "zip"
                                                                     ' The encrypted copy always ends in _FS.zip, and
@@ -205,11 +197,12 @@ Partial Public Class frmMain
                                                             ' The remote name is the bare file name after
                                                             ' remove_acento, plus "_FS_" and numb + 1. For
                                                             ' example, "rel.doc" with numb 4 becomes
-                                                            ' "rel.doc_FS_5.zip". numb is not changed in this
-                                                            ' method, so every file in a run gets the same
-                                                            ' suffix, and equal file names from different
-                                                            ' folders get the same remote name.
+                                                            ' "rel.doc_FS_5.zip". Loc_Xml counts the records into
+                                                            ' numb for each file, and each sent file adds one, so
+                                                            ' equal file names from different folders get
+                                                            ' different remote names.
                                                             Client.UploadFile(fi.FullName & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                            Criar(fi, "Efetuado Com Sucesso")
                                                             txtReturn.Text = Client.GetReceivedHistory.ToString
                                                             Select Case Str_aut
                                                                 Case "zip"
@@ -231,6 +224,12 @@ Partial Public Class frmMain
                                             Next
                                         End If
                                     End While
+                                    Try
+                                        Client.UploadFile(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml", "controle_ver.xml")
+                                        Call Desconectar()
+                                    Catch ex As Exception
+                                        MessageBox.Show(ex.ToString)
+                                    End Try
                                 Else
                                     Try
                                         While L_conta.Peek() > -1
@@ -253,7 +252,6 @@ Partial Public Class frmMain
                                                     Select Case str1
                                                         Case fi.LastWriteTime.ToString
                                                         Case Else
-                                                            Criar(fi, "Efetuado Com Sucesso")
                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                             Dim Str_aut As String
                                                             pontoDeInicio = casal.LastIndexOf(".")
@@ -268,11 +266,8 @@ Partial Public Class frmMain
                                                                     Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
                                                                     oStream.PutNextEntry(oZipEntry)
                                                                     Dim oFileStream As FileStream = File.OpenRead(casal)
-                                                                    Dim nFileLength As Int32 = oFileStream.Length
-                                                                    Dim bBuffer(nFileLength) As Byte
-                                                                    oFileStream.Read(bBuffer, 0, nFileLength)
+                                                                    oFileStream.CopyTo(oStream)
                                                                     oFileStream.Close()
-                                                                    oStream.Write(bBuffer, 0, nFileLength)
                                                                     oStream.Finish()
                                                                     oStream.Close()
                                                             End Select
@@ -285,6 +280,7 @@ Partial Public Class frmMain
                                                             End Select
 
                                                             Client.UploadFile(casal & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                            Criar(fi, "Efetuado Com Sucesso")
                                                             txtReturn.Text = Client.GetReceivedHistory.ToString
                                                             Select Case Str_aut
                                                                 Case "zip"
@@ -320,6 +316,7 @@ Partial Public Class frmMain
                                         MessageBox.Show(ex.ToString)
                                     End Try
                                 End If
+                                L_conta.Close()
                             Else
                                 ' One item per daily row is added on every pass that does not
                                 ' match, which is about one per second.
@@ -360,9 +357,8 @@ Partial Public Class frmMain
                                                     If Not (InternetGetConnectedState(conexao, 0)) Then
                                                         If mlConnection = 0 Then
                                                             resultado = InternetDial(Handle, "My Connection", INTERNET_DIAL_UNATTENDED, mlConnection, 0)
-                                                            ' Exit Sub here also stops every later schedule
-                                                            ' check.
-                                                            If resultado <> 0 Then Exit Sub
+                                                            ' A failed dial skips this run; later checks go on.
+                                                            If resultado <> 0 Then L_conta.Close() : Continue For
                                                             mserver = New Process
                                                             mserver.Start("iexplore", "http://203.0.113.10/speedywebapp/servlet/logon?CPURL=http://www.vendor.example/&opcion=internet")
                                                         End If
@@ -382,6 +378,8 @@ Partial Public Class frmMain
                                                 Catch
                                                     Conf_language()
                                                     MessageBox.Show(m_ResourceManager.GetString("msg02"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, CType(WM_CLOSE, MessageBoxIcon))
+                                                    L_conta.Close()
+                                                    Continue For
                                                 End Try
                                                 ' Unlike the daily branch, this Try covers the whole
                                                 ' run. Any error it catches skips the version-log
@@ -414,30 +412,26 @@ Partial Public Class frmMain
                                                                         Case Else
                                                                             ' As in the daily branch, the record is written
                                                                             ' before compression and upload.
-                                                                            Criar(fi, "Efetuado Com Sucesso")
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             pontoDeInicio = fi.FullName.LastIndexOf(".")
                                                                             pontoDeSaida = pontoDeInicio + 1
                                                                             Str_aut = Mid(fi.FullName, pontoDeSaida + 1, 3)
-                                                                            Select Case Str_aut
-                                                                                Case "zip"
-                                                                                Case Else
-                                                                                    Dim NomeDoArquivo As String = fi.FullName & ".zip"
-                                                                                    Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
-                                                                                    oStream.SetLevel(9)
-                                                                                    Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
-                                                                                    oStream.PutNextEntry(oZipEntry)
-                                                                                    Dim oFileStream As FileStream = File.OpenRead(fi.FullName)
-                                                                                    Dim nFileLength As Int32 = oFileStream.Length
-                                                                                    Dim bBuffer(nFileLength) As Byte
-                                                                                    oFileStream.Read(bBuffer, 0, nFileLength)
-                                                                                    oFileStream.Close()
-                                                                                    oStream.Write(bBuffer, 0, nFileLength)
-                                                                                    oStream.Finish()
-                                                                                    oStream.Close()
-                                                                            End Select
-
                                                                             Try
+                                                                                Select Case Str_aut
+                                                                                    Case "zip"
+                                                                                    Case Else
+                                                                                        Dim NomeDoArquivo As String = fi.FullName & ".zip"
+                                                                                        Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
+                                                                                        oStream.SetLevel(9)
+                                                                                        Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
+                                                                                        oStream.PutNextEntry(oZipEntry)
+                                                                                        Dim oFileStream As FileStream = File.OpenRead(fi.FullName)
+                                                                                        oFileStream.CopyTo(oStream)
+                                                                                        oFileStream.Close()
+                                                                                        oStream.Finish()
+                                                                                        oStream.Close()
+                                                                                End Select
+
                                                                                 Select Case Str_aut
                                                                                     Case "zip"
                                                                                         cripto_f.EncryptData(fi.FullName, fi.FullName & "_FS.zip")
@@ -445,6 +439,7 @@ Partial Public Class frmMain
                                                                                         cripto_f.EncryptData(fi.FullName & ".zip", fi.FullName & "_FS.zip")
                                                                                 End Select
                                                                                 Client.UploadFile(fi.FullName & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                                                Criar(fi, "Efetuado Com Sucesso")
                                                                                 txtReturn.Text = Client.GetReceivedHistory.ToString
                                                                                 Select Case Str_aut
                                                                                     Case "zip"
@@ -481,7 +476,6 @@ Partial Public Class frmMain
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
-                                                                            Criar(fi, "Efetuado Com Sucesso")
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             Dim Str_aut As String
                                                                             pontoDeInicio = casal.LastIndexOf(".")
@@ -496,11 +490,8 @@ Partial Public Class frmMain
                                                                                     Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
                                                                                     oStream.PutNextEntry(oZipEntry)
                                                                                     Dim oFileStream As FileStream = File.OpenRead(casal)
-                                                                                    Dim nFileLength As Int32 = oFileStream.Length
-                                                                                    Dim bBuffer(nFileLength) As Byte
-                                                                                    oFileStream.Read(bBuffer, 0, nFileLength)
+                                                                                    oFileStream.CopyTo(oStream)
                                                                                     oFileStream.Close()
-                                                                                    oStream.Write(bBuffer, 0, nFileLength)
                                                                                     oStream.Finish()
                                                                                     oStream.Close()
                                                                             End Select
@@ -513,6 +504,7 @@ Partial Public Class frmMain
                                                                             End Select
 
                                                                             Client.UploadFile(casal & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                                            Criar(fi, "Efetuado Com Sucesso")
                                                                             txtReturn.Text = Client.GetReceivedHistory.ToString
                                                                             Select Case Str_aut
                                                                                 Case "zip"
@@ -538,11 +530,12 @@ Partial Public Class frmMain
                                                     Call Desconectar()
                                                     Conf_language()
                                                     StatusBarPanel1.Text = m_ResourceManager.GetString("msg30")
-                                                Catch
+                                                Catch ex As Exception
                                                     ' When this Catch runs, Client stays connected, and
                                                     ' the next run reuses the session.
-                                                    MessageBox.Show("teste..erro2")
+                                                    MessageBox.Show(ex.ToString)
                                                 End Try
+                                                L_conta.Close()
                                             Else
                                                 ' Each listed day that does not match today adds one
                                                 ' item per pass.
@@ -577,9 +570,8 @@ Partial Public Class frmMain
                                                     If Not (InternetGetConnectedState(conexao, 0)) Then
                                                         If mlConnection = 0 Then
                                                             resultado = InternetDial(Handle, "My Connection", INTERNET_DIAL_UNATTENDED, mlConnection, 0)
-                                                            ' Exit Sub here also stops every later schedule
-                                                            ' check.
-                                                            If resultado <> 0 Then Exit Sub
+                                                            ' A failed dial skips this run; later checks go on.
+                                                            If resultado <> 0 Then L_conta.Close() : Continue For
                                                             mserver = New Process
                                                             mserver.Start("iexplore", "http://203.0.113.10/speedywebapp/servlet/logon?CPURL=http://www.vendor.example/&opcion=internet")
                                                         End If
@@ -600,6 +592,8 @@ Partial Public Class frmMain
                                                 Catch
                                                     Conf_language()
                                                     MessageBox.Show(m_ResourceManager.GetString("msg02"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, CType(WM_CLOSE, MessageBoxIcon))
+                                                    L_conta.Close()
+                                                    Continue For
                                                 End Try
                                                 ' One Try covers the whole monthly run. Any error it
                                                 ' catches skips the version-log upload and
@@ -630,30 +624,26 @@ Partial Public Class frmMain
                                                                         Case Else
                                                                             ' As in the other branches, the record is written
                                                                             ' before compression and upload.
-                                                                            Criar(fi, "Efetuado Com Sucesso")
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             pontoDeInicio = fi.FullName.LastIndexOf(".")
                                                                             pontoDeSaida = pontoDeInicio + 1
                                                                             Str_aut = Mid(fi.FullName, pontoDeSaida + 1, 3)
-                                                                            Select Case Str_aut
-                                                                                Case "zip"
-                                                                                Case Else
-                                                                                    Dim NomeDoArquivo As String = fi.FullName & ".zip"
-                                                                                    Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
-                                                                                    oStream.SetLevel(9)
-                                                                                    Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
-                                                                                    oStream.PutNextEntry(oZipEntry)
-                                                                                    Dim oFileStream As FileStream = File.OpenRead(fi.FullName)
-                                                                                    Dim nFileLength As Int32 = oFileStream.Length
-                                                                                    Dim bBuffer(nFileLength) As Byte
-                                                                                    oFileStream.Read(bBuffer, 0, nFileLength)
-                                                                                    oFileStream.Close()
-                                                                                    oStream.Write(bBuffer, 0, nFileLength)
-                                                                                    oStream.Finish()
-                                                                                    oStream.Close()
-                                                                            End Select
-
                                                                             Try
+                                                                                Select Case Str_aut
+                                                                                    Case "zip"
+                                                                                    Case Else
+                                                                                        Dim NomeDoArquivo As String = fi.FullName & ".zip"
+                                                                                        Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
+                                                                                        oStream.SetLevel(9)
+                                                                                        Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
+                                                                                        oStream.PutNextEntry(oZipEntry)
+                                                                                        Dim oFileStream As FileStream = File.OpenRead(fi.FullName)
+                                                                                        oFileStream.CopyTo(oStream)
+                                                                                        oFileStream.Close()
+                                                                                        oStream.Finish()
+                                                                                        oStream.Close()
+                                                                                End Select
+
                                                                                 Select Case Str_aut
                                                                                     Case "zip"
                                                                                         cripto_f.EncryptData(fi.FullName, fi.FullName & "_FS.zip")
@@ -661,6 +651,7 @@ Partial Public Class frmMain
                                                                                         cripto_f.EncryptData(fi.FullName & ".zip", fi.FullName & "_FS.zip")
                                                                                 End Select
                                                                                 Client.UploadFile(fi.FullName & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                                                Criar(fi, "Efetuado Com Sucesso")
                                                                                 txtReturn.Text = Client.GetReceivedHistory.ToString
                                                                                 Select Case Str_aut
                                                                                     Case "zip"
@@ -696,7 +687,6 @@ Partial Public Class frmMain
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
-                                                                            Criar(fi, "Efetuado Com Sucesso")
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             Dim Str_aut As String
                                                                             pontoDeInicio = casal.LastIndexOf(".")
@@ -711,11 +701,8 @@ Partial Public Class frmMain
                                                                                     Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
                                                                                     oStream.PutNextEntry(oZipEntry)
                                                                                     Dim oFileStream As FileStream = File.OpenRead(casal)
-                                                                                    Dim nFileLength As Int32 = oFileStream.Length
-                                                                                    Dim bBuffer(nFileLength) As Byte
-                                                                                    oFileStream.Read(bBuffer, 0, nFileLength)
+                                                                                    oFileStream.CopyTo(oStream)
                                                                                     oFileStream.Close()
-                                                                                    oStream.Write(bBuffer, 0, nFileLength)
                                                                                     oStream.Finish()
                                                                                     oStream.Close()
                                                                             End Select
@@ -728,6 +715,7 @@ Partial Public Class frmMain
                                                                             End Select
 
                                                                             Client.UploadFile(casal & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                                            Criar(fi, "Efetuado Com Sucesso")
                                                                             txtReturn.Text = Client.GetReceivedHistory.ToString
                                                                             Select Case Str_aut
                                                                                 Case "zip"
@@ -754,9 +742,10 @@ Partial Public Class frmMain
                                                     Call Desconectar()
                                                     Conf_language()
                                                     StatusBarPanel1.Text = m_ResourceManager.GetString("msg30")
-                                                Catch
-                                                    MessageBox.Show("teste..erro2")
+                                                Catch ex As Exception
+                                                    MessageBox.Show(ex.ToString)
                                                 End Try
+                                                L_conta.Close()
                                             Else
                                                 ' Only the first character of the day field is shown
                                                 ' here, while the match above uses two.
@@ -769,12 +758,14 @@ Partial Public Class frmMain
                         End If
                     Next
                 Next
-                ' One check per second, plus however long a backup in this pass took.
-                System.Threading.Thread.Sleep(1000)
+                ' The next check falls in the next second, so no second is skipped while a pass
+                ' takes under a second.
+                System.Threading.Thread.Sleep(1000 - Date.Now.Millisecond)
             End While
         Catch ex As Exception
-            ' Any exception that escapes the inner handlers ends the endless loop here and calls
-            ' t1.Abort.
+            ' Any exception that escapes the inner handlers ends the endless loop here, is shown,
+            ' and calls t1.Abort.
+            MessageBox.Show(ex.ToString)
             t1.Abort()
         End Try
 

@@ -123,6 +123,8 @@ Partial Public Class frmMain
 
                         Conf_language()
                         MessageBox.Show(m_ResourceManager.GetString("msg02"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        consultar.Close()
+                        Throw
 
                     End Try
 
@@ -151,29 +153,25 @@ Partial Public Class frmMain
 
                                     If validar_data <> File.LastWriteTime.ToString Then
 
-                                        Criar(File, "Efetuado Com Sucesso")
-
                                         Dim exten As Integer
                                         exten = File.FullName.LastIndexOf(".")
 
                                         Dim extende As String
                                         extende = Mid(File.FullName, exten + 2, 3)
 
-                                        If extende <> "zip" Then
-                                            '----------empacotando arquivos----------------
-                                            Dim empacota_arq As New ZipOutputStream(System.IO.File.Create(File.FullName & ".zip"))
-                                            empacota_arq.SetLevel(9)
-                                            Dim entr As New ZipEntry(arqprotegido)
-                                            empacota_arq.PutNextEntry(entr)
-                                            Dim leitorU As FileStream = System.IO.File.OpenRead(File.FullName)
-                                            Dim chksU As Integer = leitorU.Length
-                                            Dim bufferU(chksU) As Byte
-                                            leitorU.Read(bufferU, 0, chksU)
-                                            empacota_arq.Write(bufferU, 0, chksU)
-                                            empacota_arq.Finish()
-                                            empacota_arq.Close()
-                                        End If
                                         Try
+                                            If extende <> "zip" Then
+                                                '----------empacotando arquivos----------------
+                                                Dim empacota_arq As New ZipOutputStream(System.IO.File.Create(File.FullName & ".zip"))
+                                                empacota_arq.SetLevel(9)
+                                                Dim entr As New ZipEntry(arqprotegido)
+                                                empacota_arq.PutNextEntry(entr)
+                                                Dim leitorU As FileStream = System.IO.File.OpenRead(File.FullName)
+                                                leitorU.CopyTo(empacota_arq)
+                                                leitorU.Close()
+                                                empacota_arq.Finish()
+                                                empacota_arq.Close()
+                                            End If
                                             If extende <> "zip" Then
                                                 cripto_f.EncryptData(File.FullName & ".zip", File.FullName & "_FS.zip")
                                             Else
@@ -181,6 +179,7 @@ Partial Public Class frmMain
                                             End If
 
                                             Me.Client.UploadFile(File.FullName & "_FS.zip", remove_acento(arqprotegido) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                            Criar(File, "Efetuado Com Sucesso")
 
                                             Me.txtReturn.Text = Me.Client.GetReceivedHistory().ToString
                                             frmSt.lblFile.Text = arqprotegido
@@ -219,28 +218,24 @@ Partial Public Class frmMain
 
                                 If validar_data <> file.LastWriteTime.ToString Then
 
-                                    Criar(file, "Efetuado Com Sucesso")
-
                                     exten = varre.LastIndexOf(".")
 
                                     Dim extende As String = Mid(varre, exten + 2, 3)
 
-                                    If extende <> "zip" Then
-                                        '----------empacotando arquivos----------------
-                                        Dim s As New ZipOutputStream(System.IO.File.Create(varre + ".zip"))
-                                        s.SetLevel(9)
-                                        Dim entry As New ZipEntry(arqprotegido)
-                                        s.PutNextEntry(entry)
-                                        Dim fs2 As FileStream = System.IO.File.OpenRead(varre)
-                                        Dim fsLen2 As Integer = fs2.Length
-                                        Dim heBuffer2(fsLen2) As Byte
-                                        fs2.Read(heBuffer2, 0, fsLen2)
-                                        s.Write(heBuffer2, 0, fsLen2)
-                                        s.Finish()
-                                        s.Close()
-
-                                    End If
                                     Try
+                                        If extende <> "zip" Then
+                                            '----------empacotando arquivos----------------
+                                            Dim s As New ZipOutputStream(System.IO.File.Create(varre + ".zip"))
+                                            s.SetLevel(9)
+                                            Dim entry As New ZipEntry(arqprotegido)
+                                            s.PutNextEntry(entry)
+                                            Dim fs2 As FileStream = System.IO.File.OpenRead(varre)
+                                            fs2.CopyTo(s)
+                                            fs2.Close()
+                                            s.Finish()
+                                            s.Close()
+
+                                        End If
 
                                         If extende <> "zip" Then
                                             cripto_f.EncryptData(varre & ".zip", varre & "_FS.zip")
@@ -250,6 +245,7 @@ Partial Public Class frmMain
                                             cripto_f.EncryptData(varre, varre & "_FS.zip")
                                         End If
                                         Me.Client.UploadFile(varre & "_FS.zip", remove_acento(arqprotegido) + "_FS" + "_" + (numb + 1).ToString + ".zip", FtpConnection.StreamModes.Binary)
+                                        Criar(file, "Efetuado Com Sucesso")
 
                                         Me.txtReturn.Text = Me.Client.GetReceivedHistory().ToString
                                         frmSt.lblFile.Text = arqprotegido
@@ -276,6 +272,7 @@ Partial Public Class frmMain
 
                         Loop
                     End If
+                    consultar.Close()
 
 
                 End If
@@ -296,7 +293,6 @@ Partial Public Class frmMain
             ProgressBar1.Value = 200
             Me.Client.Disconnect()
             ProgressBar1.Visible = False
-            tAgora.Abort()
             StOperacao(0, "", 1, "")
 
             txtReturn.Text = Me.Client.GetReceivedHistory()
@@ -358,6 +354,7 @@ Partial Public Class frmMain
 
                         End Try
                     Loop
+                    consultar.Close()
                 Catch
                     MessageBox.Show("teste..erro2")
                 End Try
@@ -488,7 +485,7 @@ Partial Public Class frmMain
             numb = resultados.Count
 
             Dim result As XPathNodeIterator = _
-               navigadorXPath.Select("/FS_CONTROLE_VER_BACKUP/arquivos/arq[@Name='" & arquivo & "']")
+               navigadorXPath.Select("/FS_CONTROLE_VER_BACKUP/arquivos/arq[@Name=""" & arquivo & """]")
 
             Dim python As String
 
@@ -519,7 +516,7 @@ Partial Public Class frmMain
             Dim navigadorXPath As XPathNavigator = xpathDoc.CreateNavigator()
 
             Dim resultados As XPathNodeIterator = _
-               navigadorXPath.Select("/FS_CONTROLE_VER_BACKUP/arquivos/arq[@ProtectedFile='" & arquivo & "']")
+               navigadorXPath.Select("/FS_CONTROLE_VER_BACKUP/arquivos/arq[@ProtectedFile=""" & arquivo & """]")
             Dim python As String
 
             While resultados.MoveNext()
@@ -634,13 +631,12 @@ Partial Public Class frmMain
             Try
                 Try
                     If Not tDELSPEC.IsAlive Then
-                        Dim thrdeletespec As New Thread(AddressOf delete_spec_file)
-                        thrdeletespec.IsBackground = True
-                        thrdeletespec.Start()
+                        tDELSPEC = New Thread(AddressOf delete_spec_file)
+                        tDELSPEC.IsBackground = True
+                        tDELSPEC.Start()
 
                     Else
                         tDELSPEC.IsBackground = True
-                        tDELSPEC.Start()
                     End If
 
                 Catch x As System.Exception

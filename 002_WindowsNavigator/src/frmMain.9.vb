@@ -64,10 +64,10 @@ Partial Public Class frmMain
                     If tDOWSPEC.IsAlive = False Then
                         threaDOW = New Thread(AddressOf Download_spec_file)
                         threaDOW.IsBackground = True
+                        tDOWSPEC = threaDOW
                         threaDOW.Start()
                     Else
                         tDOWSPEC.IsBackground = True
-                        tDOWSPEC.Start()
                     End If
 
                 Catch ex As Exception
@@ -110,7 +110,7 @@ Partial Public Class frmMain
                     newd_fs = New System.IO.DirectoryInfo(cam_download + "\VELTALIABackup_FilesReceived" + "\" + ways + "\")
                     Dim filesrc() As FileInfo = newd_fs.GetFiles
                     For Each fileo As FileInfo In filesrc
-                        If fileo.FullName.LastIndexOf("_FS") >= 0 Then
+                        If fileo.FullName.LastIndexOf("_FS_") >= 0 Then
                             cripto_f.DecryptData(fileo.FullName, fileo.FullName.Substring(0, fileo.FullName.LastIndexOf("_FS_")) + ".zip")
                             fileo.Delete()
                         End If
@@ -668,6 +668,7 @@ Partial Public Class frmMain
     Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
 
 
+        If ListView3.SelectedItems.Count = 0 Then Exit Sub
         TabControl2.SelectedTab = TabPage1
         Dim f_lish As String = localiza_cam_com() + "\VELTALIABackup\" & ListView3.SelectedItems.Item(0).SubItems.Item(1).Text & ".txt"
         Try
