@@ -762,9 +762,9 @@ Partial Public Class frmMain
                 ' takes under a second.
                 System.Threading.Thread.Sleep(1000 - Date.Now.Millisecond)
             End While
-        Catch ex As Exception
+        Catch ex As Exception When Not TypeOf ex Is System.Threading.ThreadAbortException
             ' Any exception that escapes the inner handlers ends the endless loop here, is shown,
-            ' and calls t1.Abort.
+            ' and calls t1.Abort. An abort of t1 (saving the packages aborts it) ends it unshown.
             MessageBox.Show(ex.ToString)
             t1.Abort()
         End Try
