@@ -27,7 +27,7 @@ Partial Public Class frmMain
         ' With no schedule (no package yet) there is nothing to poll.
         If tabela1.Tables.Count = 0 Then Exit Sub
         Try
-            ' While (1) converts to True. The loop ends only through Exit Sub or an exception
+            ' While (1) converts to True. The loop ends only through an abort of t1 or an exception
             ' reaching the outer Catch.
             While (1)
                 Dim Value As Object
@@ -411,7 +411,7 @@ Partial Public Class frmMain
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
                                                                             ' As in the daily branch, the record is written
-                                                                            ' before compression and upload.
+                                                                            ' once the file is sent.
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             pontoDeInicio = fi.FullName.LastIndexOf(".")
                                                                             pontoDeSaida = pontoDeInicio + 1
@@ -623,7 +623,7 @@ Partial Public Class frmMain
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
                                                                             ' As in the other branches, the record is written
-                                                                            ' before compression and upload.
+                                                                            ' once the file is sent.
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             pontoDeInicio = fi.FullName.LastIndexOf(".")
                                                                             pontoDeSaida = pontoDeInicio + 1
