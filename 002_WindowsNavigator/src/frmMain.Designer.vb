@@ -1,6 +1,7 @@
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
+#Region "Código gerado pelo Windows Form Designer "
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -1832,5 +1833,6 @@ Partial Public Class frmMain
         Me.ResumeLayout(False)
 
     End Sub
+#End Region
 
 End Class

@@ -15,6 +15,10 @@ Imports SharpZipLib.Checksums
 Imports SharpZipLib.GZip
 Imports SharpZipLib.Tar
 Imports SharpZipLib.Core
+Imports ICSharpCode.SharpZipLib.Checksums
+Imports stdole
+Imports AgentObjects
+Imports FolderBrowserDialog
 Imports System.DirectoryServices
 Imports System.Net.NetworkCredential
 Imports System.Net.CredentialCache
