@@ -9,4 +9,4 @@ if [ -z "$DISPLAY" ]; then
     export DISPLAY=:77
     sleep 1
 fi
-LD_PRELOAD=$WIN32_PRELOAD exec mono 002_WindowsNavigator/src/bin/Debug/Windows_Navigator.exe "$@"
+LD_PRELOAD=$WIN32_PRELOAD exec mono Windows_Navigator/bin/Debug/Windows_Navigator.exe "$@"
