@@ -1,6 +1,6 @@
 Imports _23053003_Criptograda.WEBINBR
 
-' J8, J10, J12: the credentials and the backup files go through the maker's ciphers and come back.
+' The credentials and the backup files go through the maker's ciphers and come back.
 Public Class CryptoTests
 
     <Test> Public Sub CredentialsRoundTrip()

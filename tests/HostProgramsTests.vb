@@ -1,6 +1,6 @@
 Imports Windows_Navigator
 
-' J18 to J21, J23, U1 and J2's file opening: the other host programs, through the stand-ins of
+' The other host programs, the tray and a file opened from the file list, through the stand-ins of
 ' stubs/ (the commands of stubs/bin log to STUBS_LOG).
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class HostProgramsTests

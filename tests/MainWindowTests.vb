@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports Windows_Navigator
 
-' J1, J2, J4, J6, J16, J22, J24: the main window as a user drives it.
+' The main window as a user drives it.
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class MainWindowTests
 

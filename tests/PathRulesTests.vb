@@ -1,6 +1,6 @@
 Imports Windows_Navigator
 
-' J2, J3: the explorer's path rules and the file list's attribute text.
+' The explorer's path rules and the file list's attribute text.
 Public Class PathRulesTests
 
     <Test> Public Sub TreePathBecomesDrivePath()

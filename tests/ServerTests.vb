@@ -2,7 +2,7 @@ Imports System.Xml
 Imports ICSharpCode.SharpZipLib.Zip
 Imports Windows_Navigator
 
-' J8 to J15: the main window against the web-service and FTP stand-ins that test.sh starts.
+' The main window against the web-service and FTP stand-ins that test.sh starts.
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
 Public Class ServerTests
 

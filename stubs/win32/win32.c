@@ -1,5 +1,5 @@
 /*
- * Stand-in for the Windows host under Mono on Linux (see PLAN.md, "The Windows host here").
+ * Stand-in for the Windows host under Mono on Linux.
  *
  * 1. Paths. LD_PRELOADed, it rewrites each path that reaches libc through the calls Mono imports:
  *    "\" becomes "/", and a drive (a path component "X:", or the leading "/:" that names Mono's
