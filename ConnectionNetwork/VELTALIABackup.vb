@@ -78,9 +78,7 @@ Public Class VELTALIABackup
             strMSG = "Connect: NO"
         End If
 
-        ' This flag is 64, which as a MsgBoxStyle selects the Information icon; changing the
-        ' constant changes the dialog.
-        MsgBox(strMSG, INTERNET_CONNECTION_CONFIGURED, "DorsaNo :: OnLineBackup")
+        MsgBox(strMSG, MsgBoxStyle.Information, "DorsaNo :: OnLineBackup")
 
     End Sub
 

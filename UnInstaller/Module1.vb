@@ -22,7 +22,7 @@ Module Module1
             For Each arquivo In arquivos
                 ' Quotes keep a path with spaces as one msiexec argument; Start returns without
                 ' waiting for the uninstall.
-                System.Diagnostics.Process.Start("msiexec", "/x " & Chr(34) & arquivo.FullName.ToString() & Chr(34))
+                System.Diagnostics.Process.Start("msiexec", "/x " & Chr(34) & arquivo.FullName & Chr(34))
                 Encontrado = True
                 Return
             Next

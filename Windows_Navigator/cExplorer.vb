@@ -228,17 +228,17 @@ Public Class cExplorerTree
             ' Standard GetDriveType codes. Code 1 (no root directory) has no case, so that letter
             ' gets no node.
             Select Case GetDriveType(stDrives)
-                Case 0
+                Case DRIVE_UNKNOWN
                     tnNode.Nodes.Add("Unknown Disk (" & Mid$(stLogicalDrives, i, 1) & ":)")
-                Case 2
+                Case DRIVE_REMOVABLE
                     tnNode.Nodes.Add("3.5 Floppy (" & Mid$(stLogicalDrives, i, 1) & ":)")
-                Case 3
+                Case DRIVE_FIXED
                     tnNode.Nodes.Add("Local Disk (" & Mid$(stLogicalDrives, i, 1) & ":)")
-                Case 4
+                Case DRIVE_REMOTE
                     tnNode.Nodes.Add("Remote Disk (" & Mid$(stLogicalDrives, i, 1) & ":)")
-                Case 5
+                Case DRIVE_CDROM
                     tnNode.Nodes.Add("CD Drive (" & Mid$(stLogicalDrives, i, 1) & ":)")
-                Case 6
+                Case DRIVE_RAMDISK
                     tnNode.Nodes.Add("Ram Disk (" & Mid$(stLogicalDrives, i, 1) & ":)")
 
             End Select
@@ -269,7 +269,7 @@ Public Class cExplorerTree
         stDrive = Mid$(stDrivePath, 1, 2)
         ftnUniversalRet = GetDriveType(stDrive)
 
-        If ftnUniversalRet <> 2 Then
+        If ftnUniversalRet <> DRIVE_REMOVABLE Then
             'if it's a CD Drive, will no proceed.
             boFound = IO.Directory.Exists(stDrivePath)
 

@@ -135,7 +135,7 @@ Partial Public Class frmMain
 
                         Do While consultar.Peek() > -1
 
-                            varre = consultar.ReadLine.ToString
+                            varre = consultar.ReadLine
 
                             Dim ndir As New DirectoryInfo(varre)
 
@@ -204,7 +204,7 @@ Partial Public Class frmMain
                         Dim exten As Integer
                         Do While consultar.Peek() > -1
 
-                            varre = consultar.ReadLine.ToString
+                            varre = consultar.ReadLine
                             Dim arqprotegido As String
                             arqprotegido = StrReverse(varre.Replace("/"c, "\"c))
                             arqprotegido = Mid(arqprotegido, 1, (InStr(arqprotegido, "\")) - 1)
@@ -264,7 +264,7 @@ Partial Public Class frmMain
 
                             Else
 
-                                Writer_log(file.FullName.ToString & " - NOT FIND - ")
+                                Writer_log(file.FullName & " - NOT FIND - ")
 
                                 Criar(file, "Arquivo nao localizado")
 
@@ -346,7 +346,7 @@ Partial Public Class frmMain
                 Dim varre As String
                 Try
                     Do While consultar.Peek() > -1
-                        varre = consultar.ReadLine.ToString
+                        varre = consultar.ReadLine
                         Try
                             Obj_ARGS = Obj_ARGS & " " & """" & varre & """" & " "
 
@@ -412,15 +412,15 @@ Partial Public Class frmMain
     Public Sub Criar(ByVal entry As FileInfo, Optional ByVal status As String = "Efetuado Com Sucesso")
         Try
 
-            Dim xmm_cria As New XmlDocument()
-            xmm_cria.Load(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
+            Dim xmlControle As New XmlDocument()
+            xmlControle.Load(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
             Dim xmlComment As XmlDocumentFragment
-            xmlComment = xmm_cria.CreateDocumentFragment()
+            xmlComment = xmlControle.CreateDocumentFragment()
             With xmlComment
-                .InnerXml = "<arq Name=" & """" & System.Security.SecurityElement.Escape(entry.FullName.ToString) & """" & " Created=" & """" & entry.CreationTime.ToString & """" & " Last_Access=" & """" & entry.LastAccessTime.ToString & """" & " Last_Writer=" & """" & entry.LastWriteTime.ToString & """" & " Backup_Effected=" & """" & Date.Now.ToString & """" & " Status_Backup=" & """" & status & """" & " ProtectedFile=" & """" & System.Security.SecurityElement.Escape(remove_acento(Path.GetFileName(entry.FullName.Replace("\"c, "/"c)))) & "_FS_" & (numb + 1).ToString & ".zip" & """" & "/>"
-                Dim nlistMusic As XmlNode = xmm_cria.DocumentElement.LastChild
-                nlistMusic.InsertAfter(xmlComment, nlistMusic.LastChild)
-                xmm_cria.Save(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
+                .InnerXml = "<arq Name=" & """" & System.Security.SecurityElement.Escape(entry.FullName) & """" & " Created=" & """" & entry.CreationTime.ToString & """" & " Last_Access=" & """" & entry.LastAccessTime.ToString & """" & " Last_Writer=" & """" & entry.LastWriteTime.ToString & """" & " Backup_Effected=" & """" & Date.Now.ToString & """" & " Status_Backup=" & """" & status & """" & " ProtectedFile=" & """" & System.Security.SecurityElement.Escape(remove_acento(Path.GetFileName(entry.FullName.Replace("\"c, "/"c)))) & "_FS_" & (numb + 1).ToString & ".zip" & """" & "/>"
+                Dim nArquivos As XmlNode = xmlControle.DocumentElement.LastChild
+                nArquivos.InsertAfter(xmlComment, nArquivos.LastChild)
+                xmlControle.Save(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
             End With
         Catch ex As System.Exception
             MessageBox.Show(ex.ToString)
@@ -431,15 +431,15 @@ Partial Public Class frmMain
 
         Try
 
-            Dim xmm_cria As New XmlDocument()
-            xmm_cria.Load(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
+            Dim xmlControle As New XmlDocument()
+            xmlControle.Load(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
             Dim xmlComment As XmlDocumentFragment
-            xmlComment = xmm_cria.CreateDocumentFragment()
+            xmlComment = xmlControle.CreateDocumentFragment()
             With xmlComment
-                .InnerXml = "<arq Nome=" & """" & System.Security.SecurityElement.Escape(file.ToString) & """" & " Criado=" & """" & """" & " Ultimo_Acesso=" & """" & """" & " Ultima_Escrita=" & """" & """" & " Backup_Efetuado=" & """" & """" & " Status_Backup=" & """" & "DELETED" & """" & "/>"
-                Dim nlistMusic As XmlNode = xmm_cria.DocumentElement.LastChild
-                nlistMusic.InsertAfter(xmlComment, nlistMusic.LastChild)
-                xmm_cria.Save(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
+                .InnerXml = "<arq Nome=" & """" & System.Security.SecurityElement.Escape(file) & """" & " Criado=" & """" & """" & " Ultimo_Acesso=" & """" & """" & " Ultima_Escrita=" & """" & """" & " Backup_Efetuado=" & """" & """" & " Status_Backup=" & """" & "DELETED" & """" & "/>"
+                Dim nArquivos As XmlNode = xmlControle.DocumentElement.LastChild
+                nArquivos.InsertAfter(xmlComment, nArquivos.LastChild)
+                xmlControle.Save(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml")
             End With
         Catch ex As System.Exception
 
@@ -487,18 +487,18 @@ Partial Public Class frmMain
             Dim result As XPathNodeIterator = _
                navigadorXPath.Select("/FS_CONTROLE_VER_BACKUP/arquivos/arq[@Name=""" & arquivo & """]")
 
-            Dim python As String
+            Dim valor As String
 
             While result.MoveNext()
 
 
-                python = result.Current.GetAttribute( _
+                valor = result.Current.GetAttribute( _
                                    "Last_Writer", "")
 
 
             End While
 
-            Return python
+            Return valor
         Catch
 
         End Try
@@ -517,18 +517,18 @@ Partial Public Class frmMain
 
             Dim resultados As XPathNodeIterator = _
                navigadorXPath.Select("/FS_CONTROLE_VER_BACKUP/arquivos/arq[@ProtectedFile=""" & arquivo & """]")
-            Dim python As String
+            Dim valor As String
 
             While resultados.MoveNext()
 
 
-                python = Mid(resultados.Current.GetAttribute( _
+                valor = Mid(resultados.Current.GetAttribute( _
                                    "Name", ""), 1, resultados.Current.GetAttribute( _
                 "Name", "").LastIndexOfAny({"\"c, "/"c}))
 
             End While
 
-            Return python
+            Return valor
 
         Catch
         End Try
@@ -613,17 +613,15 @@ Partial Public Class frmMain
         Dim menuItemCount As Integer = GetMenuItemCount(hMenu)
 
         '//remove the close entry (our X-button) and the entry before it
-        RemoveMenu(hMenu, menuItemCount - 1, 1026)
-        RemoveMenu(hMenu, menuItemCount - 2, 1026)
+        RemoveMenu(hMenu, menuItemCount - 1, MF_BYPOSITION Or MF_DISABLED)
+        RemoveMenu(hMenu, menuItemCount - 2, MF_BYPOSITION Or MF_DISABLED)
 
         '//update the caption of the window
         DrawMenuBar(hwnd)
     End Sub
 
     Private Sub LinkLabel7_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel7.LinkClicked
-        Dim obi As New Process
         Process.Start("iexplore.exe", "http://www.backupservice.example/faqclient.aspx")
-        obi.Close()
     End Sub
 
     Public Sub Deletar_Sct()

@@ -34,9 +34,9 @@ Partial Public Class frmMain
     ''' "Windows_Navigator.res.resources". The cultures below look up satellite versions of it.
     ''' </summary>
     Private m_ResourceManager As New ResourceManager("Windows_Navigator.res", System.Reflection.Assembly.GetExecutingAssembly)
-    Private m_culreEnglish As New CultureInfo("en-US")
-    Private m_culreGerman As New CultureInfo("de")
-    Private m_culrePortugu As New CultureInfo("pt-BR")
+    Private m_cultureEnglish As New CultureInfo("en-US")
+    Private m_cultureGerman As New CultureInfo("de")
+    Private m_culturePortuguese As New CultureInfo("pt-BR")
 
     ''' <summary>
     ''' A Thread object can be started only once, so each of these threads can run one time per form
@@ -216,9 +216,8 @@ Partial Public Class frmMain
             stDriveNameType = Mid(strLogicalDriveStrings, intIndex, 1) & ":"
             intItem = mWinAPI.GetDriveType(stDriveNameType)
 
-            ' GetDriveType returns 5 for CD-ROM and 3 for fixed disks. Removable and network
-            ' drives are neither recorded nor watched.
-            If intItem = 5 Then
+            ' Removable and network drives are neither recorded nor watched.
+            If intItem = mWinAPI.DRIVE_CDROM Then
                 'Save the information
                 ReDim Preserve m_CD_ROM_DRIVE_STRINGS(UBound(m_CD_ROM_DRIVE_STRINGS) + 1)
                 ' The arrays start with one slot and each hit grows them by one, then writes to
@@ -230,7 +229,7 @@ Partial Public Class frmMain
                 ' Readiness is read once at load, so a disc inserted later is not reflected in
                 ' this array.
                 m_CD_ROM_DRIVE_ENABLED(UBound(m_CD_ROM_DRIVE_ENABLED) - 1) = mDrives.ftnIsDriveReady(Mid(strLogicalDriveStrings, intIndex, 1) & ":")
-            ElseIf intItem = 3 Then
+            ElseIf intItem = mWinAPI.DRIVE_FIXED Then
                 'Add a FileSystemWatcher to monitor the file system
                 subDirSystemWatcher(Mid(strLogicalDriveStrings, intIndex, 1) & ":\")
                 ' Each fixed drive root gets both a folder watcher and a file watcher.
@@ -242,10 +241,10 @@ Partial Public Class frmMain
         For shortIndex = 0 To 1
             ' The loop index is both the icon-size flag and the image-list slot. With 0 it asks
             ' for the large system list and binds it as LVSIL_NORMAL, and with 1 it asks for the
-            ' small list and binds it as LVSIL_SMALL, through LVM_SETIMAGELIST (&H1003).
-            ' SHGFI_SYSICONINDEX (&H4000) makes the call return the list handle.
-            intReturn(shortIndex) = mWinAPI.SHGetFileInfo(Nothing, 0, shellFileInfo, System.Runtime.InteropServices.Marshal.SizeOf(shellFileInfo), &H4000 Or shortIndex)
-            mWinAPI.SendMessage(FileListA.Handle, &H1003, shortIndex, intReturn(shortIndex))
+            ' small list and binds it as LVSIL_SMALL, through LVM_SETIMAGELIST.
+            ' SHGFI.SYSICONINDEX makes the call return the list handle.
+            intReturn(shortIndex) = mWinAPI.SHGetFileInfo(Nothing, 0, shellFileInfo, System.Runtime.InteropServices.Marshal.SizeOf(shellFileInfo), mWinAPI.SHGFI.SYSICONINDEX Or shortIndex)
+            mWinAPI.SendMessage(FileListA.Handle, mWinAPI.LVM_SETIMAGELIST, shortIndex, intReturn(shortIndex))
         Next shortIndex
 
         Dim vals As String() = System.Enum.GetNames(GetType(BrowseFlags))
@@ -289,7 +288,7 @@ Partial Public Class frmMain
         Else
             ' With no lg.xml, Brazilian Portuguese is the default. It is set before
             ' Change_Language runs.
-            System.Threading.Thread.CurrentThread.CurrentUICulture = m_culrePortugu
+            System.Threading.Thread.CurrentThread.CurrentUICulture = m_culturePortuguese
 
             Me.StatusBarPanel1.Text = "onLineBackup"
 

@@ -16,7 +16,6 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Private Sub LinkLabel6_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel6.LinkClicked
-        Dim sdsd As New System.Diagnostics.Process
         ' The portal follows the checked language: Portuguese opens the partner portal, German and
         ' English the vendor portal; with no language checked nothing opens.
         If MenuItem10.Checked Then
@@ -28,7 +27,6 @@ Partial Public Class frmMain
             System.Diagnostics.Process.Start("iexplore.exe", "http://www.vendor-portal.example/login.aspx?ReturnUrl=%2fSuportClient.aspx")
             StatusBarPanel1.Text = "DorsaNo"
         End If
-        sdsd.Close()
     End Sub
 
 
@@ -538,7 +536,7 @@ Partial Public Class frmMain
 
         ' The culture must be set before Change_Language, which reads every caption under the
         ' current UI culture.
-        System.Threading.Thread.CurrentThread.CurrentUICulture = m_culreGerman
+        System.Threading.Thread.CurrentThread.CurrentUICulture = m_cultureGerman
         Change_Language()
         Save_Language("de")
         ' The three language items act as a radio group: exactly one stays checked, and
@@ -549,7 +547,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub MenuItem15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem15.Click
-        System.Threading.Thread.CurrentThread.CurrentUICulture = m_culreEnglish
+        System.Threading.Thread.CurrentThread.CurrentUICulture = m_cultureEnglish
         Change_Language()
         Save_Language("en-US")
         MenuItem12.Checked = False
@@ -558,7 +556,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
-        System.Threading.Thread.CurrentThread.CurrentUICulture = m_culrePortugu
+        System.Threading.Thread.CurrentThread.CurrentUICulture = m_culturePortuguese
         Change_Language()
         Save_Language("pt-BR")
         MenuItem12.Checked = False
@@ -572,15 +570,14 @@ Partial Public Class frmMain
     ''' connected text set by Change_Language.
     ''' </summary>
     Sub Conf_language()
-        Dim ending As Boolean = True
-        If MenuItem12.Checked = ending Then
-            System.Threading.Thread.CurrentThread.CurrentUICulture = m_culreGerman
+        If MenuItem12.Checked Then
+            System.Threading.Thread.CurrentThread.CurrentUICulture = m_cultureGerman
             StatusBarPanel1.Text = "DorsaNo"
-        ElseIf MenuItem15.Checked = ending Then
-            System.Threading.Thread.CurrentThread.CurrentUICulture = m_culreEnglish
+        ElseIf MenuItem15.Checked Then
+            System.Threading.Thread.CurrentThread.CurrentUICulture = m_cultureEnglish
             StatusBarPanel1.Text = "DorsaNo"
         Else
-            System.Threading.Thread.CurrentThread.CurrentUICulture = m_culrePortugu
+            System.Threading.Thread.CurrentThread.CurrentUICulture = m_culturePortuguese
             StatusBarPanel1.Text = "OnLineBackup"
         End If
     End Sub

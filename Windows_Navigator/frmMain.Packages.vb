@@ -318,16 +318,16 @@ Partial Public Class frmMain
 
                     If i = 1 Then
                         If xmlReader.Value = "pt-BR" Then
-                            Thread.CurrentThread.CurrentUICulture = m_culrePortugu
+                            Thread.CurrentThread.CurrentUICulture = m_culturePortuguese
                             MenuItem10.Checked = True
                             StatusBarPanel1.Text = "onLineBackup"
                         ElseIf xmlReader.Value = "de" Then
-                            Thread.CurrentThread.CurrentUICulture = m_culreGerman
+                            Thread.CurrentThread.CurrentUICulture = m_cultureGerman
                             MenuItem12.Checked = True
                             MenuItem10.Checked = False
                             StatusBarPanel1.Text = "DorsaNo"
                         Else
-                            Thread.CurrentThread.CurrentUICulture = m_culreEnglish
+                            Thread.CurrentThread.CurrentUICulture = m_cultureEnglish
                             MenuItem15.Checked = True
                             MenuItem10.Checked = False
                             StatusBarPanel1.Text = "DorsaNo"
@@ -572,8 +572,8 @@ Partial Public Class frmMain
             For iter = 0 To itens.Count - 1
 
                 .WriteStartElement("PacotePBackup")
-                .WriteAttributeString("Pacote", ListView3.Items.Item(itens(iter)).SubItems.Item(1).Text.ToString)
-                .WriteAttributeString("Agendado", ListView3.Items.Item(itens(iter)).SubItems.Item(3).Text.ToString)
+                .WriteAttributeString("Pacote", ListView3.Items.Item(itens(iter)).SubItems.Item(1).Text)
+                .WriteAttributeString("Agendado", ListView3.Items.Item(itens(iter)).SubItems.Item(3).Text)
                 .WriteEndElement()
             Next
 
@@ -672,18 +672,16 @@ Partial Public Class frmMain
         TabControl2.SelectedTab = TabPage1
         Dim f_lish As String = localiza_cam_com() + "\VELTALIABackup\" & ListView3.SelectedItems.Item(0).SubItems.Item(1).Text & ".txt"
         Try
-            Dim sr As StreamReader = New StreamReader(f_lish)
-            Dim s As StreamReader = New StreamReader(f_lish.ToString)
+            Dim s As StreamReader = New StreamReader(f_lish)
             ListView4.Items.Clear()
             While s.Peek() > -1
-                ListView4.Items.Add(s.ReadLine().ToString)
+                ListView4.Items.Add(s.ReadLine())
             End While
             Label24.Text = ListView3.SelectedItems.Item(0).SubItems.Item(1).Text
             Label25.Text = ListView3.SelectedItems.Item(0).SubItems.Item(2).Text
             Label26.Text = ListView3.SelectedItems.Item(0).SubItems.Item(3).Text
             TabControl2.SelectedTab = TabPage1
             s.Close()
-            sr.Close()
             s = Nothing
         Catch exc As Exception
             MessageBox.Show(exc.ToString)

@@ -56,8 +56,8 @@ Partial Public Class frmMain
                             ' Both sides go through the same long-time format, so only the time of
                             ' day is compared. A match needs a pass to sample the clock during
                             ' that exact second.
-                            If FormatDateTime(Dataenv, DateFormat.LongTime).ToString = Value.ToString Then
-                                ListView2.Items.Add(">>" & FormatDateTime(Dataenv, DateFormat.LongTime).ToString & " ... " & Value.ToString)
+                            If FormatDateTime(Dataenv, DateFormat.LongTime) = Value.ToString Then
+                                ListView2.Items.Add(">>" & FormatDateTime(Dataenv, DateFormat.LongTime) & " ... " & Value.ToString)
                                 ' A missing <name>.txt throws here. This line sits outside the
                                 ' connection Try, so it ends the polling loop.
                                 Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & TEMP3 & ".txt")
@@ -103,7 +103,7 @@ Partial Public Class frmMain
                                     ' message. After this Catch the run is skipped, so no file is
                                     ' recorded as sent.
                                     Conf_language()
-                                    MessageBox.Show(m_ResourceManager.GetString("msg01"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, CType(WM_CLOSE, MessageBoxIcon))
+                                    MessageBox.Show(m_ResourceManager.GetString("msg01"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     L_conta.Close()
                                     Continue For
                                 End Try
@@ -111,9 +111,9 @@ Partial Public Class frmMain
                                 ' line. Any other list holds one file path per line.
                                 If TEMP3 Like "Incremental_*" Then
                                     While L_conta.Peek() > -1
-                                        Dim casal As String
-                                        casal = L_conta.ReadLine().ToString
-                                        Dim di As DirectoryInfo = New DirectoryInfo(casal)
+                                        Dim linha As String
+                                        linha = L_conta.ReadLine()
+                                        Dim di As DirectoryInfo = New DirectoryInfo(linha)
                                         ' GetFiles covers only the top level of the folder, not
                                         ' subfolders. A line that is not an existing folder
                                         ' throws, and in this daily branch that reaches the outer
@@ -233,10 +233,10 @@ Partial Public Class frmMain
                                 Else
                                     Try
                                         While L_conta.Peek() > -1
-                                            Dim casal, Str_copy, str1 As String
-                                            casal = L_conta.ReadLine().ToString
+                                            Dim linha, Str_copy, str1 As String
+                                            linha = L_conta.ReadLine()
                                             'pegando só o nome do arquivo
-                                            Str_copy = StrReverse(casal.Replace("/"c, "\"c))
+                                            Str_copy = StrReverse(linha.Replace("/"c, "\"c))
                                             ' The same cut is made on the raw list line. This line
                                             ' is outside the per-file Try, so a line without "\" or "/"
                                             ' ends the rest of the list through the outer Catch.
@@ -244,28 +244,28 @@ Partial Public Class frmMain
                                             Str_copy = StrReverse(Str_copy)
                                             Try
 
-                                                Dim fi As FileInfo = New FileInfo(casal)
+                                                Dim fi As FileInfo = New FileInfo(linha)
                                                 If fi.Exists Then
-                                                    str1 = Loc_Xml(casal)
+                                                    str1 = Loc_Xml(linha)
 
-                                                    StatusBarPanel1.Text = casal
+                                                    StatusBarPanel1.Text = linha
                                                     Select Case str1
                                                         Case fi.LastWriteTime.ToString
                                                         Case Else
                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                             Dim Str_aut As String
-                                                            pontoDeInicio = casal.LastIndexOf(".")
+                                                            pontoDeInicio = linha.LastIndexOf(".")
                                                             pontoDeSaida = pontoDeInicio + 1
-                                                            Str_aut = Mid(casal, pontoDeSaida + 1, 3)
+                                                            Str_aut = Mid(linha, pontoDeSaida + 1, 3)
                                                             Select Case Str_aut
                                                                 Case "zip"
                                                                 Case Else
-                                                                    Dim NomeDoArquivo As String = casal & ".zip"
+                                                                    Dim NomeDoArquivo As String = linha & ".zip"
                                                                     Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
                                                                     oStream.SetLevel(9)
                                                                     Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
                                                                     oStream.PutNextEntry(oZipEntry)
-                                                                    Dim oFileStream As FileStream = File.OpenRead(casal)
+                                                                    Dim oFileStream As FileStream = File.OpenRead(linha)
                                                                     oFileStream.CopyTo(oStream)
                                                                     oFileStream.Close()
                                                                     oStream.Finish()
@@ -274,26 +274,26 @@ Partial Public Class frmMain
 
                                                             Select Case Str_aut
                                                                 Case "zip"
-                                                                    cripto_f.EncryptData(casal, casal & "_FS.zip")
+                                                                    cripto_f.EncryptData(linha, linha & "_FS.zip")
                                                                 Case Else
-                                                                    cripto_f.EncryptData(casal & ".zip", casal & "_FS.zip")
+                                                                    cripto_f.EncryptData(linha & ".zip", linha & "_FS.zip")
                                                             End Select
 
-                                                            Client.UploadFile(casal & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                            Client.UploadFile(linha & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                             Criar(fi, "Efetuado Com Sucesso")
                                                             txtReturn.Text = Client.GetReceivedHistory.ToString
                                                             Select Case Str_aut
                                                                 Case "zip"
                                                                 Case Else
-                                                                    File.Delete(casal & ".zip")
+                                                                    File.Delete(linha & ".zip")
                                                             End Select
-                                                            File.Delete(casal & "_FS.zip")
+                                                            File.Delete(linha & "_FS.zip")
 
                                                     End Select
                                                 Else
                                                     ' A listed path that does not exist is logged and
                                                     ' recorded as not found, and the list continues.
-                                                    Writer_log(fi.FullName.ToString & " - NOT FIND - ")
+                                                    Writer_log(fi.FullName & " - NOT FIND - ")
                                                     Criar(fi, "Arquivo nao localizado")
                                                 End If
                                             Catch
@@ -320,7 +320,7 @@ Partial Public Class frmMain
                             Else
                                 ' One item per daily row is added on every pass that does not
                                 ' match, which is about one per second.
-                                ListView2.Items.Add(FormatDateTime(Dataenv, DateFormat.LongTime).ToString & " ... " & Value.ToString)
+                                ListView2.Items.Add(FormatDateTime(Dataenv, DateFormat.LongTime) & " ... " & Value.ToString)
                             End If
                         End If
                         If vrec(Ctr) = "S" Then
@@ -377,7 +377,7 @@ Partial Public Class frmMain
                                                     End If
                                                 Catch
                                                     Conf_language()
-                                                    MessageBox.Show(m_ResourceManager.GetString("msg02"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, CType(WM_CLOSE, MessageBoxIcon))
+                                                    MessageBox.Show(m_ResourceManager.GetString("msg02"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                                     L_conta.Close()
                                                     Continue For
                                                 End Try
@@ -387,9 +387,9 @@ Partial Public Class frmMain
                                                 Try
                                                     If TEMP3 Like "Incremental_*" Then
                                                         While L_conta.Peek() > -1
-                                                            Dim casal As String
-                                                            casal = L_conta.ReadLine().ToString
-                                                            Dim di As DirectoryInfo = New DirectoryInfo(casal)
+                                                            Dim linha As String
+                                                            linha = L_conta.ReadLine()
+                                                            Dim di As DirectoryInfo = New DirectoryInfo(linha)
                                                             ' A line that is not an existing folder throws into
                                                             ' the Catch at the end of this run.
                                                             If (di.GetFiles.Length <> 0) Then
@@ -457,10 +457,10 @@ Partial Public Class frmMain
                                                         End While
                                                     Else
                                                         While L_conta.Peek() > -1
-                                                            Dim casal, Str_copy, str1 As String
-                                                            casal = L_conta.ReadLine().ToString
+                                                            Dim linha, Str_copy, str1 As String
+                                                            linha = L_conta.ReadLine()
                                                             'pegando só o nome do arquivo
-                                                            Str_copy = StrReverse(casal.Replace("/"c, "\"c))
+                                                            Str_copy = StrReverse(linha.Replace("/"c, "\"c))
                                                             ' A list line without "\" or "/" throws here, outside the
                                                             ' per-file Try, and ends this run through the outer
                                                             ' Catch.
@@ -468,28 +468,28 @@ Partial Public Class frmMain
                                                             Str_copy = StrReverse(Str_copy)
                                                             Try
 
-                                                                Dim fi As FileInfo = New FileInfo(casal)
+                                                                Dim fi As FileInfo = New FileInfo(linha)
                                                                 If fi.Exists Then
-                                                                    str1 = Loc_Xml(casal)
+                                                                    str1 = Loc_Xml(linha)
 
-                                                                    StatusBarPanel1.Text = casal
+                                                                    StatusBarPanel1.Text = linha
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             Dim Str_aut As String
-                                                                            pontoDeInicio = casal.LastIndexOf(".")
+                                                                            pontoDeInicio = linha.LastIndexOf(".")
                                                                             pontoDeSaida = pontoDeInicio + 1
-                                                                            Str_aut = Mid(casal, pontoDeSaida + 1, 3)
+                                                                            Str_aut = Mid(linha, pontoDeSaida + 1, 3)
                                                                             Select Case Str_aut
                                                                                 Case "zip"
                                                                                 Case Else
-                                                                                    Dim NomeDoArquivo As String = casal & ".zip"
+                                                                                    Dim NomeDoArquivo As String = linha & ".zip"
                                                                                     Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
                                                                                     oStream.SetLevel(9)
                                                                                     Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
                                                                                     oStream.PutNextEntry(oZipEntry)
-                                                                                    Dim oFileStream As FileStream = File.OpenRead(casal)
+                                                                                    Dim oFileStream As FileStream = File.OpenRead(linha)
                                                                                     oFileStream.CopyTo(oStream)
                                                                                     oFileStream.Close()
                                                                                     oStream.Finish()
@@ -498,24 +498,24 @@ Partial Public Class frmMain
 
                                                                             Select Case Str_aut
                                                                                 Case "zip"
-                                                                                    cripto_f.EncryptData(casal, casal & "_FS.zip")
+                                                                                    cripto_f.EncryptData(linha, linha & "_FS.zip")
                                                                                 Case Else
-                                                                                    cripto_f.EncryptData(casal & ".zip", casal & "_FS.zip")
+                                                                                    cripto_f.EncryptData(linha & ".zip", linha & "_FS.zip")
                                                                             End Select
 
-                                                                            Client.UploadFile(casal & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                                            Client.UploadFile(linha & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                                             Criar(fi, "Efetuado Com Sucesso")
                                                                             txtReturn.Text = Client.GetReceivedHistory.ToString
                                                                             Select Case Str_aut
                                                                                 Case "zip"
                                                                                 Case Else
-                                                                                    File.Delete(casal & ".zip")
+                                                                                    File.Delete(linha & ".zip")
                                                                             End Select
-                                                                            File.Delete(casal & "_FS.zip")
+                                                                            File.Delete(linha & "_FS.zip")
 
                                                                     End Select
                                                                 Else
-                                                                    Writer_log(fi.FullName.ToString & " - NOT FIND - ")
+                                                                    Writer_log(fi.FullName & " - NOT FIND - ")
                                                                     Criar(fi, "Arquivo nao localizado")
                                                                 End If
                                                             Catch
@@ -591,7 +591,7 @@ Partial Public Class frmMain
                                                     End If
                                                 Catch
                                                     Conf_language()
-                                                    MessageBox.Show(m_ResourceManager.GetString("msg02"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, CType(WM_CLOSE, MessageBoxIcon))
+                                                    MessageBox.Show(m_ResourceManager.GetString("msg02"), "Dorsano :: on Line Backup", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                                     L_conta.Close()
                                                     Continue For
                                                 End Try
@@ -601,9 +601,9 @@ Partial Public Class frmMain
                                                 Try
                                                     If TEMP3 Like "Incremental_*" Then
                                                         While L_conta.Peek() > -1
-                                                            Dim casal As String
-                                                            casal = L_conta.ReadLine().ToString
-                                                            Dim di As DirectoryInfo = New DirectoryInfo(casal)
+                                                            Dim linha As String
+                                                            linha = L_conta.ReadLine()
+                                                            Dim di As DirectoryInfo = New DirectoryInfo(linha)
                                                             ' A line that is not an existing folder throws into
                                                             ' the Catch at the end of this run.
                                                             If (di.GetFiles.Length <> 0) Then
@@ -669,38 +669,38 @@ Partial Public Class frmMain
                                                         End While
                                                     Else
                                                         While L_conta.Peek() > -1
-                                                            Dim casal, Str_copy, str1 As String
-                                                            casal = L_conta.ReadLine().ToString
+                                                            Dim linha, Str_copy, str1 As String
+                                                            linha = L_conta.ReadLine()
                                                             'pegando só o nome do arquivo
-                                                            Str_copy = StrReverse(casal.Replace("/"c, "\"c))
+                                                            Str_copy = StrReverse(linha.Replace("/"c, "\"c))
                                                             ' A list line without "\" or "/" throws outside the
                                                             ' per-file Try and ends this run.
                                                             Str_copy = Mid(Str_copy, 1, InStr(Str_copy, "\") - 1)
                                                             Str_copy = StrReverse(Str_copy)
                                                             Try
 
-                                                                Dim fi As FileInfo = New FileInfo(casal)
+                                                                Dim fi As FileInfo = New FileInfo(linha)
                                                                 If fi.Exists Then
-                                                                    str1 = Loc_Xml(casal)
+                                                                    str1 = Loc_Xml(linha)
 
-                                                                    StatusBarPanel1.Text = casal
+                                                                    StatusBarPanel1.Text = linha
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
                                                                             Dim pontoDeInicio, pontoDeSaida As Integer
                                                                             Dim Str_aut As String
-                                                                            pontoDeInicio = casal.LastIndexOf(".")
+                                                                            pontoDeInicio = linha.LastIndexOf(".")
                                                                             pontoDeSaida = pontoDeInicio + 1
-                                                                            Str_aut = Mid(casal, pontoDeSaida + 1, 3)
+                                                                            Str_aut = Mid(linha, pontoDeSaida + 1, 3)
                                                                             Select Case Str_aut
                                                                                 Case "zip"
                                                                                 Case Else
-                                                                                    Dim NomeDoArquivo As String = casal & ".zip"
+                                                                                    Dim NomeDoArquivo As String = linha & ".zip"
                                                                                     Dim oStream As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(File.Create(NomeDoArquivo))
                                                                                     oStream.SetLevel(9)
                                                                                     Dim oZipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(Str_copy)
                                                                                     oStream.PutNextEntry(oZipEntry)
-                                                                                    Dim oFileStream As FileStream = File.OpenRead(casal)
+                                                                                    Dim oFileStream As FileStream = File.OpenRead(linha)
                                                                                     oFileStream.CopyTo(oStream)
                                                                                     oFileStream.Close()
                                                                                     oStream.Finish()
@@ -709,24 +709,24 @@ Partial Public Class frmMain
 
                                                                             Select Case Str_aut
                                                                                 Case "zip"
-                                                                                    cripto_f.EncryptData(casal, casal & "_FS.zip")
+                                                                                    cripto_f.EncryptData(linha, linha & "_FS.zip")
                                                                                 Case Else
-                                                                                    cripto_f.EncryptData(casal & ".zip", casal & "_FS.zip")
+                                                                                    cripto_f.EncryptData(linha & ".zip", linha & "_FS.zip")
                                                                             End Select
 
-                                                                            Client.UploadFile(casal & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
+                                                                            Client.UploadFile(linha & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                                             Criar(fi, "Efetuado Com Sucesso")
                                                                             txtReturn.Text = Client.GetReceivedHistory.ToString
                                                                             Select Case Str_aut
                                                                                 Case "zip"
                                                                                 Case Else
-                                                                                    File.Delete(casal & ".zip")
+                                                                                    File.Delete(linha & ".zip")
                                                                             End Select
-                                                                            File.Delete(casal & "_FS.zip")
+                                                                            File.Delete(linha & "_FS.zip")
 
                                                                     End Select
                                                                 Else
-                                                                    Writer_log(fi.FullName.ToString & " - NOT FIND - ")
+                                                                    Writer_log(fi.FullName & " - NOT FIND - ")
                                                                     Criar(fi, "Arquivo nao localizado")
                                                                 End If
                                                             Catch

@@ -22,7 +22,7 @@ Partial Public Class frmMain
                     ' nonzero result from InternetDial ends the method.
                     If mlConnection = 0 Then
 
-                        rst = InternetDial(Me.Handle, "My Connection", &H8000, mlConnection, 0)
+                        rst = InternetDial(Me.Handle, "My Connection", INTERNET_DIAL_UNATTENDED, mlConnection, 0)
 
                         If rst Then
                             Exit Sub
@@ -139,7 +139,6 @@ Partial Public Class frmMain
                                 End If
                             Next
                             y = y / 1024
-                            y = CStr(y)
                             Conf_language()
                             StatusBarPanel3.Text = m_ResourceManager.GetString("stEU") & " " & FormatNumber(y, 2) & " KB "
                         End If
@@ -181,7 +180,6 @@ Partial Public Class frmMain
 
                             Next
                             y = y / 1024
-                            y = CStr(y)
                             Conf_language()
                             StatusBarPanel3.Text = m_ResourceManager.GetString("stEU") & " " & FormatNumber(y, 2) & " Kb"
                         End If

@@ -365,7 +365,7 @@ Partial Public Class frmMain
         m_TOP_ITEM_INDEX(0) = SendMessage(FileListA.Handle, LVM_GETTOPINDEX, 0, 0)
         If m_TOP_ITEM_INDEX(0) <> m_TOP_ITEM_INDEX(1) Then
             m_TOP_ITEM_INDEX(1) = m_TOP_ITEM_INDEX(0)
-            If CInt(m_ITEMS_COUNT(1)) < m_ICON_ALREADY_ADDED_FA.Length Then
+            If m_ITEMS_COUNT(1) < m_ICON_ALREADY_ADDED_FA.Length Then
                 subAddIcons(ExplorerTreeUNCPathA)
             Else
                 Timer2.Enabled = False
@@ -392,7 +392,7 @@ Partial Public Class frmMain
                     m_ICON_ALREADY_ADDED_FA(m_INDEX_ITEM_COUNTER(0)) = "I"
                     m_ITEMS_COUNT(1) += 1
 
-                    If CInt(m_ITEMS_COUNT(1)) <= m_ICON_ALREADY_ADDED_FA.Length Then
+                    If m_ITEMS_COUNT(1) <= m_ICON_ALREADY_ADDED_FA.Length Then
                         ' stPath is joined straight to the item text, so it must end with a path
                         ' separator.
                         m_File_Name_Path = stPath & .Items(m_INDEX_ITEM_COUNTER(0)).Text

@@ -4,9 +4,9 @@ Public Class frm_status
     ''' English, German and Portuguese.
     ''' </summary>
     Private m_ResourceManager As System.Resources.ResourceManager = New System.Resources.ResourceManager("Windows_Navigator.res", System.Reflection.Assembly.GetExecutingAssembly)
-    Private m_culreEnglish As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("en-US")
-    Private m_culreGerman As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("de")
-    Private m_culrePortugu As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("pt-BR")
+    Private m_cultureEnglish As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("en-US")
+    Private m_cultureGerman As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("de")
+    Private m_culturePortuguese As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("pt-BR")
 
     Public Sub New()
         MyBase.New()
@@ -17,7 +17,7 @@ Public Class frm_status
     ''' <summary>
     ''' LoginResult is set to Abort before Close, so it holds Abort once the form closes.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
+    Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
         lblStatus.Text = "Aborting Operation"
         LoginResult = DialogResult.Abort
         Close()

@@ -50,7 +50,7 @@ Module mSearchNodes
 
                                 'Get the current attributes of the node targeted.
                                 shAttributes = GetFileAttributes(stCurrentNode(shCurrentNode))
-                                If (shAttributes And &H10) = 0 Then
+                                If (shAttributes And FILE_ATTRIBUTE_DIRECTORY) = 0 Then
                                     ' Indexing by shCurrentNode assumes the node had no children
                                     ' before this loop.
                                     .Nodes(shCurrentNode).ForeColor = Color.LightSteelBlue

@@ -38,9 +38,9 @@ Partial Public Class outExpress
     Function ver_contatos()
         Dim objApplication As New Outlook.ApplicationClass()
         Dim objNameSpace As Outlook.NameSpace
-        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        objNameSpace = objApplication.GetNamespace("MAPI")
         Dim olFolder As Outlook.MAPIFolder
-        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts), Outlook.MAPIFolder)
+        olFolder = objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts)
         Dim olItemContact As Outlook.ContactItem
         Dim olItems As Outlook.Items
         olItems = olFolder.Items
@@ -69,18 +69,18 @@ Partial Public Class outExpress
     Function ver_notes()
         Dim objApplication As New Outlook.ApplicationClass()
         Dim objNameSpace As Outlook.NameSpace
-        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        objNameSpace = objApplication.GetNamespace("MAPI")
         Dim olFolder As Outlook.MAPIFolder
-        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderNotes), Outlook.MAPIFolder)
-        Dim olItemContact As Outlook.NoteItem
+        olFolder = objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderNotes)
+        Dim olItemNote As Outlook.NoteItem
         Dim olItems As Outlook.Items
         olItems = olFolder.Items
         Dim i As Integer
         Try
-            olItemContact = CType(olItems.GetFirst(), Outlook.NoteItem)
+            olItemNote = CType(olItems.GetFirst(), Outlook.NoteItem)
             For i = 1 To olFolder.Items.Count
-                ListView2.Items.Add(olItemContact.Subject, 1)
-                olItemContact = CType(olItems.GetNext(), Outlook.NoteItem)
+                ListView2.Items.Add(olItemNote.Subject, 1)
+                olItemNote = CType(olItems.GetNext(), Outlook.NoteItem)
             Next
         Catch
         End Try
@@ -89,18 +89,18 @@ Partial Public Class outExpress
     Function localizar_note(ByVal str As String)
         Dim objApplication As New Outlook.ApplicationClass()
         Dim objNameSpace As Outlook.NameSpace
-        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        objNameSpace = objApplication.GetNamespace("MAPI")
         Dim olFolder As Outlook.MAPIFolder
-        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderNotes), Outlook.MAPIFolder)
-        Dim olItemContact As Outlook.NoteItem
+        olFolder = objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderNotes)
+        Dim olItemNote As Outlook.NoteItem
         Dim olItems As Outlook.Items
         olItems = olFolder.Items
         Try
             ' Doubling each embedded quote keeps a subject containing quotes inside the filter
             ' string. Find returns only the first match, so notes sharing a subject always show
             ' the first one. With no match, reading Body throws, and the Catch clears the text.
-            olItemContact = CType(olItems.Find("[Subject]=""" & Replace(str, """", """""") & """"), Outlook.NoteItem)
-            txtBNotes.Text = olItemContact.Body
+            olItemNote = CType(olItems.Find("[Subject]=""" & Replace(str, """", """""") & """"), Outlook.NoteItem)
+            txtBNotes.Text = olItemNote.Body
         Catch
             txtBNotes.Text = ""
         End Try
@@ -110,28 +110,28 @@ Partial Public Class outExpress
     Function ver_emails()
         Dim objApplication As New Outlook.ApplicationClass()
         Dim objNameSpace As Outlook.NameSpace
-        objNameSpace = CType(objApplication.GetNamespace("MAPI"), Outlook.NameSpace)
+        objNameSpace = objApplication.GetNamespace("MAPI")
         Dim olFolder As Outlook.MAPIFolder
-        olFolder = CType(objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox), Outlook.MAPIFolder)
-        Dim olItemContact As Outlook.MailItem
+        olFolder = objNameSpace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)
+        Dim olItemMail As Outlook.MailItem
         Dim olItems As Outlook.Items
         olItems = olFolder.Items
         Dim i As Integer
         Dim itmX As System.Windows.Forms.ListViewItem
         Try
-            olItemContact = TryCast(olItems.GetFirst(), Outlook.MailItem)
+            olItemMail = TryCast(olItems.GetFirst(), Outlook.MailItem)
             ' The same rule applies here: an inbox item that isn't a MailItem, such as a meeting
             ' request, is skipped.
             For i = 1 To olFolder.Items.Count
-                If olItemContact IsNot Nothing Then
+                If olItemMail IsNot Nothing Then
                     ' The empty first text fills the width-0 first column, so sender and subject
                     ' land under their headers.
                     itmX = New ListViewItem("", 0)
-                    itmX.SubItems.Add(olItemContact.SenderName)
-                    itmX.SubItems.Add(olItemContact.Subject)
+                    itmX.SubItems.Add(olItemMail.SenderName)
+                    itmX.SubItems.Add(olItemMail.Subject)
                     ListView3.Items.AddRange(New System.Windows.Forms.ListViewItem() {itmX})
                 End If
-                olItemContact = TryCast(olItems.GetNext(), Outlook.MailItem)
+                olItemMail = TryCast(olItems.GetNext(), Outlook.MailItem)
             Next
         Catch
         End Try
