@@ -20,9 +20,8 @@ Public Class Painel
         Dim cor As Color
         Dim Panel As New Panel
 
-        ' The string "200" is converted implicitly to the Integer 200.
-        Panel.Width = "200"
-        Panel.Height = "200"
+        Panel.Width = 200
+        Panel.Height = 200
         Panel.BackColor = Color.Lavender
         Panel.Visible = True
         Panel.BringToFront()

@@ -26,7 +26,6 @@ Public Class config_App
     ''' </summary>
     Public Function GetServerName() As String
 
-        Dim wxProxy As New WebProxy
         Try
             Return WebProxy.GetDefaultProxy.Address.Host
         Catch
@@ -41,7 +40,6 @@ Public Class config_App
     ''' </summary>
     Public Function GetServerPort() As String
 
-        Dim wxProxy As New WebProxy
         Try
             Return WebProxy.GetDefaultProxy.Address.Port
         Catch

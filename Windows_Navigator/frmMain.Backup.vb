@@ -25,7 +25,7 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Public Sub Atualiza_Thread()
-        Dim thrBackupLocal As New Thread(AddressOf Menssagem)
+        Dim thrBackupLocal As New Thread(AddressOf Backup_Agendado)
         thrBackupLocal.IsBackground = True
         thrBackupLocal.Start()
     End Sub

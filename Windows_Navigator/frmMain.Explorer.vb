@@ -42,7 +42,7 @@ Partial Public Class frmMain
     ''' A Thread object can be started only once, so each of these threads can run one time per form
     ''' instance. A second Start throws ThreadStateException.
     ''' </summary>
-    Public t1 As New Thread(New ThreadStart(AddressOf Menssagem))
+    Public t1 As New Thread(New ThreadStart(AddressOf Backup_Agendado))
 
     Public tAgora As New Thread(New ThreadStart(AddressOf Backup_now))
 

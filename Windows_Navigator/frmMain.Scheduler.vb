@@ -8,15 +8,14 @@ Partial Public Class frmMain
     ''' day and time match now, it connects, then compresses, encrypts and uploads the changed files
     ''' of the named list.
     ''' </summary>
-    Public Sub Menssagem()
+    Public Sub Backup_Agendado()
         Dim vvalor As Integer
         Dim vrec() As String
         Dim tabela1 As New DataSet
-        Dim vvw As Integer, TEMP1 As String
+        Dim delimitador As String
         Dim vsienvio As Integer
-        Dim TEMP2, TEMP3 As String
-        TEMP1 = "["
-        vvw = 0
+        Dim agenda, pacote As String
+        delimitador = "["
         Try
             ' A missing or unreadable extrato.xml leaves no table, and the method ends below.
             ' Schedules are read only once, so later edits to
@@ -39,12 +38,12 @@ Partial Public Class frmMain
                 ' Row(0) names the list file <name>.txt and Row(1) holds the schedule string. A
                 ' DBNull in either column throws on the string assignment.
                 For Each Row In tabela1.Tables(0).Rows
-                    TEMP2 = Row(1)
-                    TEMP3 = Row(0)
-                    ' TEMP1 is "[", so the schedule string is cut at every "[". The kind ("D", "S"
+                    agenda = Row(1)
+                    pacote = Row(0)
+                    ' The schedule string is cut at every "[". The kind ("D", "S"
                     ' or "M") is one field, the time is always the last field, and weekly or
                     ' monthly entries hold the fields in between.
-                    vrec = TEMP2.Split(TEMP1)
+                    vrec = agenda.Split(delimitador)
                     For Ctr As Integer = vrec.GetLowerBound(0) To vrec.GetUpperBound(0)
                         vvalor = vrec.GetUpperBound(0)
                         If vrec(Ctr) = "D" Then
@@ -60,7 +59,7 @@ Partial Public Class frmMain
                                 ListView2.Items.Add(">>" & FormatDateTime(Dataenv, DateFormat.LongTime) & " ... " & Value.ToString)
                                 ' A missing <name>.txt throws here. This line sits outside the
                                 ' connection Try, so it ends the polling loop.
-                                Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & TEMP3 & ".txt")
+                                Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & pacote & ".txt")
                                 Dim resultado As Integer
                                 Dim mserver As Process
 
@@ -109,7 +108,7 @@ Partial Public Class frmMain
                                 End Try
                                 ' Lists whose name starts with "Incremental_" hold one folder per
                                 ' line. Any other list holds one file path per line.
-                                If TEMP3 Like "Incremental_*" Then
+                                If pacote Like "Incremental_*" Then
                                     While L_conta.Peek() > -1
                                         Dim linha As String
                                         linha = L_conta.ReadLine()
@@ -347,7 +346,7 @@ Partial Public Class frmMain
                                                 ' As in the daily branch, the list file is opened
                                                 ' outside any Try, so a missing file ends the
                                                 ' polling loop.
-                                                Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & TEMP3 & ".txt")
+                                                Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & pacote & ".txt")
 
                                                 Dim resultado As Integer
                                                 Dim mserver As Process
@@ -385,7 +384,7 @@ Partial Public Class frmMain
                                                 ' run. Any error it catches skips the version-log
                                                 ' upload and Desconectar.
                                                 Try
-                                                    If TEMP3 Like "Incremental_*" Then
+                                                    If pacote Like "Incremental_*" Then
                                                         While L_conta.Peek() > -1
                                                             Dim linha As String
                                                             linha = L_conta.ReadLine()
@@ -561,7 +560,7 @@ Partial Public Class frmMain
 
                                                 ' A missing list file throws outside any Try and
                                                 ' ends the polling loop.
-                                                Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & TEMP3 & ".txt")
+                                                Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & pacote & ".txt")
 
                                                 Dim resultado As Integer
                                                 Dim mserver As Process
@@ -599,7 +598,7 @@ Partial Public Class frmMain
                                                 ' catches skips the version-log upload and
                                                 ' Desconectar.
                                                 Try
-                                                    If TEMP3 Like "Incremental_*" Then
+                                                    If pacote Like "Incremental_*" Then
                                                         While L_conta.Peek() > -1
                                                             Dim linha As String
                                                             linha = L_conta.ReadLine()

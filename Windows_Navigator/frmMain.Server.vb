@@ -249,7 +249,7 @@ Partial Public Class frmMain
                 ' Resetting the result keeps a later dialog from acting on the same abort.
                 LoginResult = Windows.Forms.DialogResult.None
                 If tAgora.IsAlive Then
-                    Abortar1()
+                    Abortar_Backup()
 
                     If tAgora.ThreadState = Threading.ThreadState.Running Then
                         StatusBarPanel1.Text = "Aborted Operation"
@@ -275,12 +275,12 @@ Partial Public Class frmMain
     ''' The disconnect runs on a background thread because Abortar loops until the client reports it
     ''' is disconnected.
     ''' </summary>
-    Sub Abortar1()
+    Sub Abortar_Backup()
         StatusBarPanel1.Text = "Aborted Operation"
         ProgressBar1.Visible = False
 
         If Abort.IsAlive = False Then
-            Dim tRest As New System.Threading.Thread(AddressOf Abortar) : tRest.IsBackground = True : tRest.Start()
+            Dim tAbort As New System.Threading.Thread(AddressOf Abortar) : tAbort.IsBackground = True : tAbort.Start()
         Else
             Abort.IsBackground = True : Abort.Start()
         End If

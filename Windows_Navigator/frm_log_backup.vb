@@ -29,10 +29,9 @@ Public Class frm_log_backup
 
                 ds.ReadXml(Fi.FullName)
 
-                Dim dt_log As DataTable = New DataTable()
                 ' Index 1 is the second table ReadXml builds from the file, so the log needs at
                 ' least two tables; with fewer, the catch below runs.
-                dt_log = ds.Tables(1)
+                Dim dt_log As DataTable = ds.Tables(1)
 
                 'Criação do table style da dataGrid
                 Dim dgts As DataGridTableStyle = New DataGridTableStyle()

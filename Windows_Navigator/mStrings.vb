@@ -4,22 +4,22 @@ Module mStrings
     Public Function ftnGetUNCExplorerPath(ByVal stPath As String) As String
 
         Dim shPosStart, shPosEnd, shPosMyComputer As Short
-        Dim stComputerName As String
+        Dim stDrive As String
 
         ' Expects a tree path such as "My Computer\Local Disk (C:)\Windows"; the two characters
         ' after "(" give "C:" and the text after ")" gives "\Windows", so the result is
         ' "C:\Windows\".
         shPosStart = InStr(stPath, "(", CompareMethod.Text)
-        stComputerName = Mid(stPath, shPosStart + 1, 2)
+        stDrive = Mid(stPath, shPosStart + 1, 2)
         shPosEnd = InStr(stPath, ")", CompareMethod.Text)
         ' Text compare makes this match the lowercased paths callers pass in.
         shPosMyComputer = InStr(stPath, "My Computer", CompareMethod.Text)
 
         If shPosMyComputer > 0 Then
-            If Right(stComputerName, 1) <> "\" Then
-                ftnGetUNCExplorerPath = stComputerName & Mid$(stPath, shPosEnd + 1, Len(stPath)) & "\"
+            If Right(stDrive, 1) <> "\" Then
+                ftnGetUNCExplorerPath = stDrive & Mid$(stPath, shPosEnd + 1, Len(stPath)) & "\"
             Else
-                ftnGetUNCExplorerPath = stComputerName & Mid$(stPath, shPosEnd + 1, Len(stPath))
+                ftnGetUNCExplorerPath = stDrive & Mid$(stPath, shPosEnd + 1, Len(stPath))
             End If
         Else
             ' The result is Nothing when "My Computer" is absent.
