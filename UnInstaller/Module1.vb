@@ -1,7 +1,6 @@
 Imports System.IO
 
 Module Module1
-    Dim Processo As New System.Diagnostics.Process
     Dim Encontrado As Boolean
     <STAThread()>
     Sub Main()
