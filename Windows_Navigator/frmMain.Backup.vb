@@ -25,9 +25,9 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Public Sub Atualiza_Thread()
-        Dim thrBackupLocal As New Thread(AddressOf Backup_Agendado)
-        thrBackupLocal.IsBackground = True
-        thrBackupLocal.Start()
+        t1 = New Thread(AddressOf Backup_Agendado)
+        t1.IsBackground = True
+        t1.Start()
     End Sub
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click

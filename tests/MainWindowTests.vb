@@ -83,8 +83,11 @@ Public Class MainWindowTests
         form.TextBox5.Text = "ana"
         form.TextBox6.Text = "secret"
         Messages.Clear()
+        Dim poll As Threading.Thread = form.t1
         Click(form.Button10)
         Assert.That(Messages, [Is].EqualTo({"O pacote foi criado e agendado."}))
+        ' The poll started for the saved schedule is the one the next save stops.
+        Assert.That(form.t1, [Is].Not.SameAs(poll).And.Property("IsAlive").True)
         Assert.That(File.ReadAllLines(Path.Combine(DataFolder, "docs.txt")), Has.Length.EqualTo(2).And.Some.EndsWith("Docs\a.txt"))
         Dim extrato As New XmlDocument
         extrato.Load(Path.Combine(DataFolder, "extrato.xml"))
