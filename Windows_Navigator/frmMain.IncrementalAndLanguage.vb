@@ -572,13 +572,13 @@ Partial Public Class frmMain
     Sub Conf_language()
         If MenuItem12.Checked Then
             System.Threading.Thread.CurrentThread.CurrentUICulture = m_cultureGerman
-            StatusBarPanel1.Text = "DorsaNo"
+            Invoke(New MethodInvoker(Sub() StatusBarPanel1.Text = "DorsaNo"))
         ElseIf MenuItem15.Checked Then
             System.Threading.Thread.CurrentThread.CurrentUICulture = m_cultureEnglish
-            StatusBarPanel1.Text = "DorsaNo"
+            Invoke(New MethodInvoker(Sub() StatusBarPanel1.Text = "DorsaNo"))
         Else
             System.Threading.Thread.CurrentThread.CurrentUICulture = m_culturePortuguese
-            StatusBarPanel1.Text = "OnLineBackup"
+            Invoke(New MethodInvoker(Sub() StatusBarPanel1.Text = "OnLineBackup"))
         End If
     End Sub
 

@@ -6,7 +6,8 @@ Partial Public Class frmMain
     ''' <summary>
     ''' This method polls the schedules read from extrato.xml once per second. For each entry whose
     ''' day and time match now, it connects, then compresses, encrypts and uploads the changed files
-    ''' of the named list.
+    ''' of the named list. It runs on its own thread (t1), so its changes to the window's controls are
+    ''' handed to the window's thread.
     ''' </summary>
     Public Sub Backup_Agendado()
         Dim vvalor As Integer
@@ -56,7 +57,7 @@ Partial Public Class frmMain
                             ' day is compared. A match needs a pass to sample the clock during
                             ' that exact second.
                             If FormatDateTime(Dataenv, DateFormat.LongTime) = Value.ToString Then
-                                ListView2.Items.Add(">>" & FormatDateTime(Dataenv, DateFormat.LongTime) & " ... " & Value.ToString)
+                                BeginInvoke(New Action(Of String)(Sub(texto) ListView2.Items.Add(texto)), ">>" & FormatDateTime(Dataenv, DateFormat.LongTime) & " ... " & Value.ToString)
                                 ' A missing <name>.txt throws here. This line sits outside the
                                 ' connection Try, so it ends the polling loop.
                                 Dim L_conta As New StreamReader(localiza_cam_com() & "\VELTALIABackup\" & pacote & ".txt")
@@ -93,9 +94,9 @@ Partial Public Class frmMain
                                     End If
                                     If Client.IsConnected Then
                                         Call StOperacao(0, "", 1, "")
-                                        txtReturn.Text = Client.GetReceivedHistory
-                                        MenuItem13.Enabled = True
-                                        MenuItem29.Enabled = True
+                                        BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory)
+                                        BeginInvoke(New MethodInvoker(Sub() MenuItem13.Enabled = True))
+                                        BeginInvoke(New MethodInvoker(Sub() MenuItem29.Enabled = True))
                                     End If
                                 Catch
                                     ' Conf_language runs before m_ResourceManager is read for the
@@ -138,7 +139,7 @@ Partial Public Class frmMain
 
                                                 Str_rev = Loc_Xml(fi.FullName)
 
-                                                StatusBarPanel1.Text = fi.FullName
+                                                BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), fi.FullName)
                                                 Select Case Str_rev
                                                     ' A file whose Loc_Xml value equals
                                                     ' LastWriteTime.ToString counts as unchanged and is
@@ -202,7 +203,7 @@ Partial Public Class frmMain
                                                             ' different remote names.
                                                             Client.UploadFile(fi.FullName & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                             Criar(fi, "Efetuado Com Sucesso")
-                                                            txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                            BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                             Select Case Str_aut
                                                                 Case "zip"
                                                                 Case Else
@@ -247,7 +248,7 @@ Partial Public Class frmMain
                                                 If fi.Exists Then
                                                     str1 = Loc_Xml(linha)
 
-                                                    StatusBarPanel1.Text = linha
+                                                    BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), linha)
                                                     Select Case str1
                                                         Case fi.LastWriteTime.ToString
                                                         Case Else
@@ -280,7 +281,7 @@ Partial Public Class frmMain
 
                                                             Client.UploadFile(linha & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                             Criar(fi, "Efetuado Com Sucesso")
-                                                            txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                            BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                             Select Case Str_aut
                                                                 Case "zip"
                                                                 Case Else
@@ -304,12 +305,12 @@ Partial Public Class frmMain
                                         ' failed.
                                         Client.UploadFile(localiza_cam_com() & "\VELTALIABackup\controle_ver.xml", "controle_ver.xml")
                                         Call StOperacao(0, "", 1, "")
-                                        txtReturn.Text = Client.GetReceivedHistory
+                                        BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory)
                                         ' The next scheduled run reconnects through the Not
                                         ' Client.IsConnected check.
                                         Call Desconectar()
                                         Conf_language()
-                                        StatusBarPanel1.Text = m_ResourceManager.GetString("msg30")
+                                        BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), m_ResourceManager.GetString("msg30"))
 
                                     Catch ex As Exception
                                         MessageBox.Show(ex.ToString)
@@ -319,7 +320,7 @@ Partial Public Class frmMain
                             Else
                                 ' One item per daily row is added on every pass that does not
                                 ' match, which is about one per second.
-                                ListView2.Items.Add(FormatDateTime(Dataenv, DateFormat.LongTime) & " ... " & Value.ToString)
+                                BeginInvoke(New Action(Of String)(Sub(texto) ListView2.Items.Add(texto)), FormatDateTime(Dataenv, DateFormat.LongTime) & " ... " & Value.ToString)
                             End If
                         End If
                         If vrec(Ctr) = "S" Then
@@ -342,7 +343,7 @@ Partial Public Class frmMain
                                             ' They must match the machine's long-time format
                                             ' exactly, e.g. "14:30:00".
                                             If Mid(vrec(vsienvio), 4, 8) = FormatDateTime(Date.Now(), DateFormat.LongTime) Then
-                                                ListView2.Items.Add(">>" & Mid(vrec(vsienvio), 4, 8) & " ... " & Value.ToString)
+                                                BeginInvoke(New Action(Of String)(Sub(texto) ListView2.Items.Add(texto)), ">>" & Mid(vrec(vsienvio), 4, 8) & " ... " & Value.ToString)
                                                 ' As in the daily branch, the list file is opened
                                                 ' outside any Try, so a missing file ends the
                                                 ' polling loop.
@@ -370,9 +371,9 @@ Partial Public Class frmMain
                                                         Client.Connect()
                                                     End If
                                                     If Client.IsConnected Then
-                                                        MenuItem13.Enabled = True
-                                                        MenuItem29.Enabled = True
-                                                        txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                        BeginInvoke(New MethodInvoker(Sub() MenuItem13.Enabled = True))
+                                                        BeginInvoke(New MethodInvoker(Sub() MenuItem29.Enabled = True))
+                                                        BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                     End If
                                                 Catch
                                                     Conf_language()
@@ -405,7 +406,7 @@ Partial Public Class frmMain
                                                                     ' LastWriteTime.ToString.
                                                                     str1 = Loc_Xml(fi.FullName)
 
-                                                                    StatusBarPanel1.Text = fi.FullName
+                                                                    BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), fi.FullName)
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
@@ -439,7 +440,7 @@ Partial Public Class frmMain
                                                                                 End Select
                                                                                 Client.UploadFile(fi.FullName & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                                                 Criar(fi, "Efetuado Com Sucesso")
-                                                                                txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                                                BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                                                 Select Case Str_aut
                                                                                     Case "zip"
                                                                                     Case Else
@@ -471,7 +472,7 @@ Partial Public Class frmMain
                                                                 If fi.Exists Then
                                                                     str1 = Loc_Xml(linha)
 
-                                                                    StatusBarPanel1.Text = linha
+                                                                    BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), linha)
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
@@ -504,7 +505,7 @@ Partial Public Class frmMain
 
                                                                             Client.UploadFile(linha & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                                             Criar(fi, "Efetuado Com Sucesso")
-                                                                            txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                                            BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                                             Select Case Str_aut
                                                                                 Case "zip"
                                                                                 Case Else
@@ -528,7 +529,7 @@ Partial Public Class frmMain
 
                                                     Call Desconectar()
                                                     Conf_language()
-                                                    StatusBarPanel1.Text = m_ResourceManager.GetString("msg30")
+                                                    BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), m_ResourceManager.GetString("msg30"))
                                                 Catch ex As Exception
                                                     ' When this Catch runs, Client stays connected, and
                                                     ' the next run reuses the session.
@@ -538,7 +539,7 @@ Partial Public Class frmMain
                                             Else
                                                 ' Each listed day that does not match today adds one
                                                 ' item per pass.
-                                                ListView2.Items.Add(Mid(vrec(Ctr2), 1, 1) & ".." & Mid(vrec(vsienvio), 4, 8) & ".." & FormatDateTime(Date.Now(), DateFormat.LongTime))
+                                                BeginInvoke(New Action(Of String)(Sub(texto) ListView2.Items.Add(texto)), Mid(vrec(Ctr2), 1, 1) & ".." & Mid(vrec(vsienvio), 4, 8) & ".." & FormatDateTime(Date.Now(), DateFormat.LongTime))
                                             End If
                                     End Select
                                 End If
@@ -556,7 +557,7 @@ Partial Public Class frmMain
                                         ' never fires in a 30-day month.
                                         Case System.DateTime.Now.Day
                                             If Mid(vrec(vsienvio), 4, 8) = FormatDateTime(Date.Now(), DateFormat.LongTime) Then
-                                                ListView2.Items.Add(">>" & Mid(vrec(vsienvio), 4, 8) & " ... " & Value.ToString)
+                                                BeginInvoke(New Action(Of String)(Sub(texto) ListView2.Items.Add(texto)), ">>" & Mid(vrec(vsienvio), 4, 8) & " ... " & Value.ToString)
 
                                                 ' A missing list file throws outside any Try and
                                                 ' ends the polling loop.
@@ -583,10 +584,10 @@ Partial Public Class frmMain
                                                         Client.Connect()
                                                     End If
                                                     If Client.IsConnected Then
-                                                        MenuItem13.Enabled = True
-                                                        MenuItem29.Enabled = True
+                                                        BeginInvoke(New MethodInvoker(Sub() MenuItem13.Enabled = True))
+                                                        BeginInvoke(New MethodInvoker(Sub() MenuItem29.Enabled = True))
 
-                                                        txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                        BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                     End If
                                                 Catch
                                                     Conf_language()
@@ -617,7 +618,7 @@ Partial Public Class frmMain
 
                                                                     str1 = Loc_Xml(fi.FullName)
 
-                                                                    StatusBarPanel1.Text = fi.FullName
+                                                                    BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), fi.FullName)
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
@@ -651,7 +652,7 @@ Partial Public Class frmMain
                                                                                 End Select
                                                                                 Client.UploadFile(fi.FullName & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                                                 Criar(fi, "Efetuado Com Sucesso")
-                                                                                txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                                                BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                                                 Select Case Str_aut
                                                                                     Case "zip"
                                                                                     Case Else
@@ -682,7 +683,7 @@ Partial Public Class frmMain
                                                                 If fi.Exists Then
                                                                     str1 = Loc_Xml(linha)
 
-                                                                    StatusBarPanel1.Text = linha
+                                                                    BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), linha)
                                                                     Select Case str1
                                                                         Case fi.LastWriteTime.ToString
                                                                         Case Else
@@ -715,7 +716,7 @@ Partial Public Class frmMain
 
                                                                             Client.UploadFile(linha & "_FS.zip", remove_acento(Str_copy) + "_FS" + "_" + (numb + 1).ToString + ".zip")
                                                                             Criar(fi, "Efetuado Com Sucesso")
-                                                                            txtReturn.Text = Client.GetReceivedHistory.ToString
+                                                                            BeginInvoke(New Action(Of String)(Sub(texto) txtReturn.Text = texto), Client.GetReceivedHistory.ToString)
                                                                             Select Case Str_aut
                                                                                 Case "zip"
                                                                                 Case Else
@@ -740,7 +741,7 @@ Partial Public Class frmMain
 
                                                     Call Desconectar()
                                                     Conf_language()
-                                                    StatusBarPanel1.Text = m_ResourceManager.GetString("msg30")
+                                                    BeginInvoke(New Action(Of String)(Sub(texto) StatusBarPanel1.Text = texto), m_ResourceManager.GetString("msg30"))
                                                 Catch ex As Exception
                                                     MessageBox.Show(ex.ToString)
                                                 End Try
@@ -748,7 +749,7 @@ Partial Public Class frmMain
                                             Else
                                                 ' Only the first character of the day field is shown
                                                 ' here, while the match above uses two.
-                                                ListView2.Items.Add(Mid(vrec(Ctr2), 1, 1) & ".." & Mid(vrec(vsienvio), 4, 8) & ".." & FormatDateTime(Date.Now(), DateFormat.LongTime))
+                                                BeginInvoke(New Action(Of String)(Sub(texto) ListView2.Items.Add(texto)), Mid(vrec(Ctr2), 1, 1) & ".." & Mid(vrec(vsienvio), 4, 8) & ".." & FormatDateTime(Date.Now(), DateFormat.LongTime))
                                             End If
 
                                     End Select

@@ -181,7 +181,7 @@ Partial Public Class frmMain
                             Next
                             y = y / 1024
                             Conf_language()
-                            StatusBarPanel3.Text = m_ResourceManager.GetString("stEU") & " " & FormatNumber(y, 2) & " Kb"
+                            Invoke(New Action(Of String)(Sub(texto) StatusBarPanel3.Text = texto), m_ResourceManager.GetString("stEU") & " " & FormatNumber(y, 2) & " Kb")
                         End If
                     Else
                         MessageBox.Show("not getList")
@@ -296,8 +296,8 @@ Partial Public Class frmMain
         listar_server_files2()
         tConn.Abort()
         Client.Disconnect()
-        MenuItem13.Enabled = False
-        MenuItem29.Enabled = False
+        Invoke(New MethodInvoker(Sub() MenuItem13.Enabled = False))
+        Invoke(New MethodInvoker(Sub() MenuItem29.Enabled = False))
 
     End Sub
 

@@ -32,6 +32,9 @@ Module Host
         RemoveHandler Application.ThreadException, AddressOf Logged
         AddHandler Application.ThreadException, AddressOf Logged
         Dim form As New Windows_Navigator.frmMain
+        ' The program's window stays open until its exit ends the process; a window a test disposes
+        ' ends its scheduler poll, which would otherwise go on handing changes to no window.
+        AddHandler form.Disposed, Sub() form.t1.Abort()
         Run(Sub() form.Show())
         Return form
     End Function
